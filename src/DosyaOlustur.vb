@@ -324,7 +324,7 @@ Public Class DosyaOlustur
                     End If
                 End If
 
-                Dim Kayit_Tarihi As String = Now.ToString("yyyy-MM-dd HH:ss")
+                Dim Kayit_Tarihi As String = Now.ToString("yyyy-MM-dd HH:mm")
                 Dim BarkodItem As String = dt.Rows(i)("BARKOD")
 
                 If gonderildiSayac = 0 Then
@@ -354,7 +354,7 @@ Public Class DosyaOlustur
                         Dim FiyatMetin As String = Fiyat.ToString("#0.#000000").Replace(",", ".")
                         deger_(0) = deger_(0) & "(" & Urun_No & ",'" & stok_kodu & "',1,1," & FiyatMetin & "," & FiyatMetin & " ,'" & Kayit_Tarihi & "'," & SERVERCOMPANYID & "," & Birim_No & "),"
                     Catch ex As Exception
-                        listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy ss:dd") & " : Fiyatsız ürün. " & Urun_Adi & "-" & Birim)
+                        listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy HH:mm") & " : Fiyatsız ürün. " & Urun_Adi & "-" & Birim)
                         EklendiMi = 1
                     End Try
                 Else
@@ -603,7 +603,7 @@ Public Class DosyaOlustur
                             cmdFiyat.ExecuteNonQuery()
 
                         Catch ex As Exception
-                            listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy ss:dd") & " : Fiyatsız ürün. " & Mid(dt.Rows(i)("AD").ToString, 1, 60) & "-" & Barkod)
+                            listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy HH:mm") & " : Fiyatsız ürün. " & Mid(dt.Rows(i)("AD").ToString, 1, 60) & "-" & Barkod)
                             EklendiMi = 1
                         End Try
                     Else
@@ -630,7 +630,7 @@ Public Class DosyaOlustur
                                 cmdFiyat.ExecuteNonQuery()
 
                             Catch ex As Exception
-                                listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy ss:dd") & " : Fiyatsız ürün. " & Mid(dt.Rows(i)("AD").ToString, 1, 60) & "-" & Barkod)
+                                listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy HH:mm") & " : Fiyatsız ürün. " & Mid(dt.Rows(i)("AD").ToString, 1, 60) & "-" & Barkod)
                                 EklendiMi = 1
                             End Try
                         Next
@@ -965,6 +965,7 @@ Public Class DosyaOlustur
                     cmd.Parameters.AddWithValue("@HCheck", HCheck)
                     cmd.Parameters.AddWithValue("@Yetkili", yetkiKontrolBir)
                     cmd.ExecuteNonQuery()
+                    If IsNothing(yetkiSiralari) = False AndAlso yetkiSiralari.Rows.Count > 0 Then
                     For z As Integer = 1 To 58
                         If IIf(IsDBNull(yetkiSiralari.Rows(0)("Y" & z)) = True, 0, yetkiSiralari.Rows(0)("Y" & z)) Then
                             Dim sql1 As String = "INSERT INTO POS_KASIYERYETKI(Yetki_ID,Kasiyer_No,Yetki_Kodu,Kayit_Tarihi,SERVERCOMPANYID) VALUES(@Yetki_ID,@Kasiyer_No,@Yetki_Kodu,@Kayit_Tarihi,@SERVERCOMPANYID)"
@@ -977,6 +978,7 @@ Public Class DosyaOlustur
                             cmd3.ExecuteNonQuery()
                         End If
                     Next
+                    End If
 
                     Using dt1 As DataTable = DT_data_Inter("SELECT CASHREGISTERNO FROM SERVER_CASHREGISTER", "SERVER_CASHREGISTER")
                         For x = 0 To dt1.Rows.Count - 1

@@ -371,9 +371,11 @@ Public Class Form1
         dgr.ShowDialog()
         If dgr.donusTipi = 1 Then
             secilenKasalar()
-            ' Mode 0 marks the standard label-key send; the touch-screen handler sets 1 before its
-            ' own call.
+            ' The label-source chooser sets 0 for the quick-menu keys or 1 for the products of the
+            ' shortcut stock groups; closed without a choice, the quick-menu keys (0) stay.
             etiketIslemTuru = 0
+            Dim tur As New EtiketTuru
+            tur.ShowDialog()
             Dim prgs As System.Type = GetType(WaitForm1)
             SplashScreenManager.ShowForm(prgs)
             Dim donen As String = olustur.EtiketGonder(kasalarSicilNo, kasalar, etiketIslemTuru)
