@@ -155,8 +155,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Function
 
         Private Sub Rebuild()
-            Grid.CurrentCell = Nothing
             syncing = True
+            Grid.CurrentCell = Nothing
             Grid.Rows.Clear()
             Grid.Columns.Clear()
             If HasChecks Then Grid.Columns.Add(New DataGridViewCheckBoxColumn With {.HeaderText = "", .Width = 30})
@@ -190,8 +190,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Private Sub FillRows()
             Dim pos = Grid.CurrentCellAddress
-            Grid.CurrentCell = Nothing
             syncing = True
+            Grid.CurrentCell = Nothing
             Try
                 Grid.Rows.Clear()
                 If dv Is Nothing Then Return
