@@ -104,7 +104,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Inherits BaseView
         Implements ISupportInitialize
         Friend ReadOnly Grid As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
-            .EditMode = DataGridViewEditMode.EditOnEnter, .BackgroundColor = SystemColors.Window}
+            .BackgroundColor = SystemColors.Window}
         Private dv As DataView
         Private ReadOnly ticked As New HashSet(Of DataRow)
         Private syncing As Boolean
