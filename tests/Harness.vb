@@ -117,12 +117,15 @@ End Class
 ''' </summary>
 Public Class Ui
     Public Shared ReadOnly Messages As New List(Of String)
+    Public Shared ReadOnly Errors As New List(Of Exception)
     Private Shared ReadOnly pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Private Shared ReadOnly handled As New HashSet(Of Form)
     Private Shared WithEvents poll As Timer
+    Private Shared deadline As Date
 
     Public Shared Sub Start()
-        Messages.Clear() : pending.Clear() : handled.Clear()
+        Messages.Clear() : Errors.Clear() : pending.Clear() : handled.Clear()
+        deadline = Date.Now.AddSeconds(60)
         poll = New Timer With {.Interval = 50}
         poll.Start()
     End Sub
@@ -133,6 +136,7 @@ Public Class Ui
             f.Close()
         Next
         Application.DoEvents()
+        If Errors.Count > 0 Then Throw New AggregateException(Errors)
     End Sub
 
     ''' <summary>Runs act on the next form of type T once it is shown (typically a modal dialog).</summary>
@@ -141,6 +145,14 @@ Public Class Ui
     End Sub
 
     Private Shared Sub Poll_Tick(sender As Object, e As EventArgs) Handles poll.Tick
+        If Date.Now > deadline Then
+            ' A dialog that nothing answers would hang the run: close every window instead.
+            Errors.Add(New TimeoutException("A window stayed open: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(w) w.Text))))
+            deadline = Date.MaxValue
+            For Each w In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                w.Close()
+            Next
+        End If
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse handled.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
@@ -153,7 +165,16 @@ Public Class Ui
                 handled.Add(f)
                 Dim act = pending(i).Value
                 pending.RemoveAt(i)
-                act(f)
+                ' Run from the dialog's own message loop, not inside this tick, so the timer can
+                ' go on closing the message boxes that the action opens.
+                f.BeginInvoke(New Action(Sub()
+                                             Try
+                                                 act(f)
+                                             Catch ex As Exception
+                                                 Errors.Add(ex)
+                                                 f.Close()
+                                             End Try
+                                         End Sub))
             End If
         Next
     End Sub
