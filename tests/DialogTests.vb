@@ -169,4 +169,142 @@ Public Class DialogTests
         Assert.Equal({"False:True:True:False"}, Db.Lines("SQL", "SELECT Y1,Y2,Y5,Y3 FROM MARKET_KASA_YETKI WHERE YETKI_KODU='MUDUR'"))
         Assert.NotEqual(130, CInt(Db.Scalar("SQL", "SELECT ID FROM MARKET_KASA_YETKI")))
     End Sub
+
+    <Fact>
+    Public Sub Etiket_tuslari_saves_the_quick_menu_and_sends_it_when_hizli_menu_is_chosen()
+        Seed.Base()
+        Seed.Products()
+        Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD", 1, "8690001")
+        Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD", 2, "2790002")
+        Dim f = Seed.MainWithTicks(0, 1)
+        Dim shown As String = Nothing
+        Ui.OnShown(Of EtiketTuslari)(Sub(d)
+                                         Dim grdw = View(d, "GRDW")
+                                         shown = grdw.RowCount & ":" & grdw.GetRowCellDisplayText(0, "FK_STOK_BARKOD")
+                                         grdw.GetDataRow(1)("FK_STOK_BARKOD") = ""
+                                         grdw.GetDataRow(4)("FK_STOK_BARKOD") = "8690001"
+                                         Ui.Click(d, "BarButtonItem1")
+                                     End Sub)
+        Ui.OnShown(Of EtiketTuru)(Sub(d) Ui.Click(d, "Button1"))
+        Ui.Click(f, "ETIKETTUSLARI")
+        Assert.Equal("32:Elma", shown)
+        Assert.Equal({"1:8690001", "5:8690001"}, Db.Lines("SQL", "SELECT ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU ORDER BY ID"))
+        Assert.Equal({"1:Etiket"}, Db.Lines("INTERKASA", "SELECT ID,Grup_Adi FROM POS_ETIKET_GRUP"))
+        Assert.Equal({"1:8690001:K001", "1:8690001:K002", "5:8690001:K001", "5:8690001:K002"}, Db.Lines("INTERKASA", "SELECT Tus_No,Barkod,Sicil_No FROM POS_ETIKET ORDER BY Tus_No,Sicil_No"))
+        Assert.Equal({RegisterId("K001") & ":251:1", RegisterId("K002") & ":251:1"}, Seed.Messages())
+    End Sub
+
+    <Fact>
+    Public Sub Etiket_tuslari_sends_the_shortcut_groups_products_or_nothing_without_kaydet()
+        Seed.Base()
+        Seed.Products()
+        Db.Insert("SQL", "STOK_GRUP", "ID,AD,USTID,KISAYOL,SIRA", 20, "Meyve", 0, True, 1)
+        Db.Insert("SQL", "STOK_GRUP", "ID,AD,USTID,KISAYOL,SIRA", 21, "Gizli", 0, False, 2)
+        Db.Exec("SQL", "UPDATE STOK SET STOK_GRUP=20, KISAYOL=1")
+        Dim f = Seed.MainWithTicks(0)
+        Ui.OnShown(Of EtiketTuslari)(Sub(d) d.Close())
+        Ui.Click(f, "ETIKETTUSLARI")
+        Assert.Empty(Seed.Messages())
+        Ui.OnShown(Of EtiketTuslari)(Sub(d) Ui.Click(d, "BarButtonItem1"))
+        Ui.OnShown(Of EtiketTuru)(Sub(d) Ui.Click(d, "Button2"))
+        Ui.Click(f, "ETIKETTUSLARI")
+        Assert.Equal({"1:Meyve:1"}, Db.Lines("INTERKASA", "SELECT ID,Grup_Adi,Grup_Sira FROM POS_ETIKET_GRUP"))
+        Assert.Equal({"1:1:8690001:K001", "1:2:2790002:K001"}, Db.Lines("INTERKASA", "SELECT Grup_ID,Tus_No,Barkod,Sicil_No FROM POS_ETIKET ORDER BY Tus_No"))
+        Assert.Equal({RegisterId("K001") & ":251:1"}, Seed.Messages())
+    End Sub
+
+    ''' <summary>Key groups of K001, of several registers (SICILNO 0) and of K002; one key in K001's group.</summary>
+    Private Shared Sub KeyGroups()
+        Db.Insert("SQL", "POS_HIZLI_MENU_GRUP", "ID,SICILNO,AD", 1000, "K001", "Sıcak")
+        Db.Insert("SQL", "POS_HIZLI_MENU_GRUP", "ID,SICILNO,AD", 1001, "0", "Ortak")
+        Db.Insert("SQL", "POS_HIZLI_MENU_GRUP", "ID,SICILNO,AD", 1002, "K002", "Diğer")
+        Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD,POS_HIZLI_MENU_GRUP", 1, "8690001", 1000)
+    End Sub
+
+    Private Shared Function Offered(d As EtiketTuslariDokunmatik) As String
+        Dim source = DirectCast(Ui.Part(Of SearchLookUpEdit)(d, "GRUPLAR").Properties.DataSource, DataTable)
+        Return d.Text & ":" & String.Join(",", source.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("AD"))))
+    End Function
+
+    <Fact>
+    Public Sub Dokunmatik_edits_a_registers_group_adds_a_group_and_sends_them()
+        Seed.Base()
+        Seed.Products()
+        KeyGroups()
+        Dim f = Seed.MainWithTicks(0)
+        Dim shown As New List(Of String)
+        Ui.OnShown(Of EtiketTuslariDokunmatik)(Sub(d)
+                                                   shown.Add(Offered(d))
+                                                   Ui.Part(Of SearchLookUpEdit)(d, "GRUPLAR").EditValue = 1000
+                                                   Dim grdw = View(d, "GRDW")
+                                                   shown.Add(CStr(grdw.GetRowCellValue(0, "FK_STOK_BARKOD")))
+                                                   grdw.GetDataRow(4)("FK_STOK_BARKOD") = "2790002"
+                                                   Ui.Click(d, "BarButtonItem1")
+                                                   Ui.OnShown(Of EtiketGrupEkle)(Sub(g)
+                                                                                     DirectCast(Ui.Part(Of GridControl)(g, "GridControl1").DataSource, DataTable).Rows.Add(DBNull.Value, DBNull.Value, "Soğuk")
+                                                                                     Ui.Click(g, "BarButtonItem1")
+                                                                                 End Sub)
+                                                   Ui.Click(d, "BarButtonItem2")
+                                                   shown.Add(Offered(d))
+                                                   Ui.Click(d, "BarButtonItem3")
+                                               End Sub)
+        Ui.Click(f, "ETIKET_TUSLARI_DOKUNMATIK_BTN")
+        Assert.Equal({"K001:Sıcak", "8690001", "K001:Sıcak,Soğuk"}, shown)
+        Assert.Equal({"Kayıt başarılı", "İşlem Tamamlandı."}, Ui.Messages)
+        Assert.Equal({"1:8690001", "5:2790002"}, Db.Lines("SQL", "SELECT ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP=1000 ORDER BY ID"))
+        Assert.Equal({"1:Sıcak", "2:Soğuk"}, Db.Lines("INTERKASA", "SELECT ID,Grup_Adi FROM POS_ETIKET_GRUP ORDER BY ID"))
+        Assert.Equal({"1:1:8690001:K001", "1:2:2790002:K001"}, Db.Lines("INTERKASA", "SELECT Grup_ID,Tus_No,Barkod,Sicil_No FROM POS_ETIKET ORDER BY Tus_No"))
+        Assert.Equal({RegisterId("K001") & ":251:1"}, Seed.Messages())
+    End Sub
+
+    <Fact>
+    Public Sub Dokunmatik_for_several_registers_offers_the_shared_groups_and_cikis_sends_nothing()
+        Seed.Base()
+        KeyGroups()
+        Dim f = Seed.MainWithTicks(0, 1)
+        Dim shown As String = Nothing
+        Ui.OnShown(Of EtiketTuslariDokunmatik)(Sub(d)
+                                                   shown = Offered(d)
+                                                   Ui.Click(d, "BarButtonItem4")
+                                               End Sub)
+        Ui.Click(f, "ETIKET_TUSLARI_DOKUNMATIK_BTN")
+        Assert.Equal("Seçilen Kasalar:Ortak", shown)
+        Assert.Empty(Seed.Messages())
+    End Sub
+
+    <Fact>
+    Public Sub Belge_dizayn_shows_a_document_types_boxes_and_saves_them_for_every_register()
+        Seed.Base()
+        Db.Insert("INTERKASA", "POS_KOORDINAT", "Sicil_No,Tip,X1,Y1,X2,Y2,X3,Y3,Satir", "K001", 2, 10, 11, 12, 13, 14, 15, 40)
+        Db.Insert("INTERKASA", "POS_KOORDINAT", "Sicil_No,Tip,X1,Y1,X2,Y2,X3,Y3,Satir", "K001", 3, 30, 31, 32, 33, 34, 35, 50)
+        Dim f = Seed.MainWithTicks(1)
+        Dim shown As New List(Of String)
+        Ui.OnShown(Of Kordinat)(Sub(d)
+                                    shown.Add(Ui.Part(Of TextBox)(d, "X1").Text)
+                                    Ui.Part(Of ComboBox)(d, "belgeTuru").SelectedIndex = 1
+                                    shown.Add(Ui.Part(Of TextBox)(d, "X1").Text & ":" & Ui.Part(Of TextBox)(d, "SATIR").Text)
+                                    Ui.Part(Of TextBox)(d, "X1").Text = "99"
+                                    Ui.Click(d, "KAYDET")
+                                End Sub)
+        Ui.Click(f, "BELGEDIZAYN")
+        Assert.Equal({"10", "30:50"}, shown)
+        Assert.Equal({"İşlem tamamlandı."}, Ui.Messages)
+        Assert.Equal({"K001:99:35:50", "K002:99:35:50", "T009:99:35:50"}, Db.Lines("INTERKASA", "SELECT Sicil_No,X1,Y3,Satir FROM POS_KOORDINAT WHERE Tip=3 ORDER BY Sicil_No"))
+        Assert.Equal({"K001:10"}, Db.Lines("INTERKASA", "SELECT Sicil_No,X1 FROM POS_KOORDINAT WHERE Tip=2"))
+        Assert.Equal({RegisterId("K002") & ":5:1"}, Seed.Messages())
+    End Sub
+
+    <Fact>
+    Public Sub Belge_dizayn_tumunu_kaydet_writes_all_four_document_types()
+        Seed.Base()
+        Dim f = Seed.MainWithTicks(0)
+        Ui.OnShown(Of Kordinat)(Sub(d)
+                                    For Each n In {"X1", "Y1", "X2", "Y2", "X3", "Y3", "SATIR"}
+                                        Ui.Part(Of TextBox)(d, n).Text = "7"
+                                    Next
+                                    Ui.Click(d, "TUMUNUKAYDET")
+                                End Sub)
+        Ui.Click(f, "BELGEDIZAYN")
+        Assert.Equal({"2:3", "3:3", "4:3", "5:3"}, Db.Lines("INTERKASA", "SELECT Tip,COUNT(*) FROM POS_KOORDINAT GROUP BY Tip ORDER BY Tip"))
+    End Sub
 End Class

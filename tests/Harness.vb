@@ -103,7 +103,7 @@ Public Class Db
     ''' <summary>Each row of a query as its values joined by ":" (decimals without trailing zeros).</summary>
     Public Shared Function Lines(database As String, sql As String, ParamArray values() As Object) As String()
         Return Rows(database, sql, values).Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray.Select(
-            Function(v) If(TypeOf v Is Decimal, CDec(v).ToString("0.####", Globalization.CultureInfo.InvariantCulture), CStr(v))))).ToArray()
+            Function(v) If(TypeOf v Is Decimal, CDec(v).ToString("0.####", Globalization.CultureInfo.InvariantCulture), Convert.ToString(v))))).ToArray()
     End Function
 
     Public Shared Function Scalar(database As String, sql As String, ParamArray values() As Object) As Object
