@@ -25,11 +25,12 @@ End Class
 Public Class Db
     Implements IDisposable
     Private Shared server As Process
+    Private Shared data As String
     Public Shared ReadOnly Root As String = FindRoot()
 
     Public Sub New()
         StopServer()
-        Dim data = Path.Combine(Path.GetTempPath(), "garvimex-tests", Guid.NewGuid().ToString("N"))
+        data = Path.Combine(Path.GetTempPath(), "garvimex-tests", Guid.NewGuid().ToString("N"))
         Dim psi As New ProcessStartInfo("mono", String.Format("""{0}"" --port 14334 --data ""{1}"" --sql ""{2}""",
             Path.Combine(Root, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe"), data, Path.Combine(Root, "sql"))) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
@@ -46,6 +47,7 @@ Public Class Db
 
     Public Shared Sub StopServer()
         If server IsNot Nothing AndAlso Not server.HasExited Then server.Kill() : server.WaitForExit()
+        If data IsNot Nothing AndAlso Directory.Exists(data) Then Directory.Delete(data, True)
         SqlConnection.ClearAllPools()
     End Sub
 
