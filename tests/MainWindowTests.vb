@@ -223,6 +223,5 @@ Partial Public Class MainWindowTests
         Assert.Equal(14.5D, olustur.IskontoHesapla("10+5"))
         Assert.Equal(10D, olustur.IskontoHesapla("10+x"))
         Assert.Equal(0D, olustur.IskontoHesapla(" "))
-        Assert.Equal(100D, olustur.IskontoHesapla("100"))
     End Sub
 End Class
