@@ -133,25 +133,23 @@ Partial Public Class Session
     End Property
 
     Public Function ExecuteBatch(sql As String, params As Dictionary(Of String, Object)) As List(Of StatementResult)
-        Dim v As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase), res As New List(Of StatementResult)
+        Dim v As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         If params IsNot Nothing Then
             For Each p In params : v(If(p.Key.StartsWith("@"), p.Key, "@" & p.Key)) = If(p.Value, DBNull.Value) : Next
         End If
-        SyncLock Db
-            Try
-                RunText(sql, v, New Dictionary(Of String, ColumnInfo)(StringComparer.OrdinalIgnoreCase), res)
-            Catch ex As SqliteException
-                Throw Map(ex)
-            End Try
-        End SyncLock
-        Return res
+        Return Locked(Sub(res) RunText(sql, v, New Dictionary(Of String, ColumnInfo)(StringComparer.OrdinalIgnoreCase), res))
     End Function
 
     Public Function ExecuteProcedure(name As String, args As List(Of KeyValuePair(Of String, Object))) As List(Of StatementResult)
+        Return Locked(Sub(res) CallProc(name, args, res))
+    End Function
+
+    ' Runs work on the database's connection alone, with SQLite's errors as SQL Server's.
+    Private Function Locked(work As Action(Of List(Of StatementResult))) As List(Of StatementResult)
         Dim res As New List(Of StatementResult)
         SyncLock Db
             Try
-                CallProc(name, args, res)
+                work(res)
             Catch ex As SqliteException
                 Throw Map(ex)
             End Try
