@@ -212,7 +212,7 @@ Public Class DosyaOlustur
         Dim CarpanDeger As Decimal = 100
         For Each m As String In iskOranlari
             If IsNumeric(m.Replace(".", ciCulture.NumberFormat.NumberDecimalSeparator)) Then
-                Dim oran As Decimal = m.Replace(".", ciCulture.NumberFormat.NumberDecimalSeparator)
+                Dim oran As Decimal = Convert.ToDecimal(m.Replace(".", ciCulture.NumberFormat.NumberDecimalSeparator), ciCulture)
                 CarpanDeger *= (100 - oran) / 100
             End If
         Next

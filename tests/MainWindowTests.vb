@@ -219,9 +219,12 @@ Partial Public Class MainWindowTests
     <Fact>
     Public Sub Iskonto_hesapla_chains_the_discounts()
         Seed.Base()
+        Ui.OpenMain()
         Dim olustur As New DosyaOlustur
         Assert.Equal(14.5D, olustur.IskontoHesapla("10+5"))
         Assert.Equal(10D, olustur.IskontoHesapla("10+x"))
         Assert.Equal(0D, olustur.IskontoHesapla(" "))
+        Assert.Equal(12.5D, olustur.IskontoHesapla("12.5"))
+        Assert.Equal(12.25D, olustur.IskontoHesapla("10+2.5"))
     End Sub
 End Class
