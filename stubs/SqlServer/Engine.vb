@@ -34,7 +34,7 @@ Friend Class Proc
 End Class
 
 Public Class Database
-    Public Shared DataDir As String = ".", SqlDir As String = "."
+    Public Shared DataDir As String = ".", SqlDir As String = ".", SeedDir As String
     Private Shared ReadOnly All As New Dictionary(Of String, Database)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly Name As String
     Friend Conn As SqliteConnection
@@ -81,13 +81,17 @@ Public Class Database
             Exec("CREATE TABLE __SEQ(NAME NVARCHAR(128) COLLATE NOCASE PRIMARY KEY, NEXTV BIGINT, INC BIGINT, TYPE NVARCHAR(30))")
             Exec("CREATE TABLE __PROCS(NAME NVARCHAR(128) COLLATE NOCASE PRIMARY KEY, BODY NVARCHAR(-1))")
             Dim s As New Session(Me)
-            For Each batch In Regex.Split(IO.File.ReadAllText(src), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
-                Try
-                    s.RunText(batch, New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase), New Dictionary(Of String, ColumnInfo)(StringComparer.OrdinalIgnoreCase), New List(Of StatementResult))
-                Catch ex As Exception
-                    Dim e = If(TypeOf ex Is SqliteException, Session.Map(CType(ex, SqliteException)), TryCast(ex, SqlServerException))
-                    Throw New SqlServerException(If(e Is Nothing, 50000, e.Number), $"{src}: {If(e Is Nothing, ex.Message, e.Message)} in: {Left(batch.Trim(), 300)}")
-                End Try
+            ' The schema, then the sample rows of --seed (if it has a file for this database).
+            For Each f In {src, If(SeedDir Is Nothing, "", Path.Combine(SeedDir, name & ".sql"))}
+                If Not IO.File.Exists(f) Then Continue For
+                For Each batch In Regex.Split(IO.File.ReadAllText(f), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+                    Try
+                        s.RunText(batch, New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase), New Dictionary(Of String, ColumnInfo)(StringComparer.OrdinalIgnoreCase), New List(Of StatementResult))
+                    Catch ex As Exception
+                        Dim e = If(TypeOf ex Is SqliteException, Session.Map(CType(ex, SqliteException)), TryCast(ex, SqlServerException))
+                        Throw New SqlServerException(If(e Is Nothing, 50000, e.Number), $"{f}: {If(e Is Nothing, ex.Message, e.Message)} in: {Left(batch.Trim(), 300)}")
+                    End Try
+                Next
             Next
             Exec("COMMIT")
         Catch

@@ -1,4 +1,4 @@
-' Stand-in for SQL Server: reads --port/--data/--sql, listens on 127.0.0.1 and serves each client on its own thread.
+' Stand-in for SQL Server: reads --port/--data/--sql/--seed, listens on 127.0.0.1 and serves each client on its own thread.
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
@@ -11,6 +11,7 @@ Module Program
                 Case "--port" : port = CInt(args(i + 1))
                 Case "--data" : Database.DataDir = args(i + 1)
                 Case "--sql" : Database.SqlDir = args(i + 1)
+                Case "--seed" : Database.SeedDir = args(i + 1)
             End Select
         Next
         IO.Directory.CreateDirectory(Database.DataDir)
