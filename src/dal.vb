@@ -88,7 +88,7 @@ Public Class dal
                                 SQL = Mid(INSERT, 1, INSERT.Length - 1) & ")" & Mid(MID_DEK, 1, MID_DEK.Length - 1) & ")"
 
                             Else
-                                If C = 0 Then
+                                If C = sql_Dizisi.Count - 1 Then
                                     FK = HT("ID").ToString
                                 End If
 
@@ -115,6 +115,11 @@ Public Class dal
                         If KIMIM = 0 Then
                             SQL = "SELECT COLUMN_NAME,ISNULL(CHARACTER_MAXIMUM_LENGTH,0) AS COLUM_SIZE ,DATA_TYPE FROM INFORMATION_SCHEMA.COLUMNS WITH (NOLOCK) WHERE TABLE_NAME ='" & Replace(HT("TABLO").ToString, "'", "''") & "'"
                             DT = DT_data(SQL, HT("TABLO").ToString)
+                            If IsNothing(DT) Then
+                                error_status = "E"
+                                TRANS.Rollback()
+                                Return
+                            End If
                             KIMIM = KIM_NERDE.Count + 1
                             KIM_NERDE.Add(HT("TABLO").ToString, KIMIM)
                             KIM_ICERIK.Add(DT)
@@ -149,7 +154,7 @@ Public Class dal
                                 Else
                                     If DATA_TYPE <> "date" And DATA_TYPE <> "datetime" Then
                                         If IsNumeric(COL_SIZE) Then
-                                            If VALUE.Length > COL_SIZE Then VALUE = Mid(VALUE.ToString, 1, COL_SIZE).Trim
+                                            If COL_SIZE > 0 AndAlso VALUE.Length > COL_SIZE Then VALUE = Mid(VALUE.ToString, 1, COL_SIZE).Trim
                                         End If
                                     End If
 
@@ -180,6 +185,7 @@ Public Class dal
                 Next
 
                 TRANS.Commit()
+                Ek_sorgular.Clear()
                 error_status = FK
             Catch ex As SqlException
                 error_status = "E"
@@ -269,7 +275,7 @@ Public Class dal
             End If
 
         Catch ex As Exception
-
+            Kapat()
             Return Nothing
         End Try
 
@@ -294,7 +300,7 @@ Public Class dal
             End If
 
         Catch ex As Exception
-
+            Kapat()
             Return Nothing
         End Try
 
@@ -340,6 +346,7 @@ Public Class dal
 
                 kaydet_Satir("INSERT INTO SEQUNCES(ID,TABLO)VALUES(" & Degerver_SEQUNCES & ",'" & Replace(TABLO, "'", "''") & "')")
             Catch ex As Exception
+                Throw
 
             End Try
             conx.Close()
@@ -350,13 +357,13 @@ Public Class dal
         Select Case gelentip
             Case "bigint"
                 tip_sayisalmi = True
-            Case "decimal"
+            Case "decimal", "numeric"
                 tip_sayisalmi = True
             Case "float"
                 tip_sayisalmi = True
             Case "int"
                 tip_sayisalmi = True
-            Case "money"
+            Case "money", "smallmoney"
                 tip_sayisalmi = True
             Case "real"
                 tip_sayisalmi = True
@@ -455,6 +462,7 @@ Public Class dal
 
         SQL = "SELECT STOK,BARKOD,KDV_DAHILMI,FIYAT,ISKONTO_HESAP,KDV_TOPTAN,KUR,CARPAN,MIKTAR_GIRIS  FROM FIS_DETAY WITH (NOLOCK) WHERE FIS=" & FIS_ID
         Dim DT_DETAY As DataTable = DT_data(SQL, "FIS_DETAY")
+        If IsNothing(DT_DETAY) Then Return False
         For I = 0 To DT_DETAY.Rows.Count - 1
             If MIKTAR_ISLE(DT_DETAY.Rows(I)) = False Then
                 Return False
