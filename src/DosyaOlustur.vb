@@ -187,7 +187,7 @@ Public Class DosyaOlustur
                     cmd.Parameters.AddWithValue("@Kayit_Tarihi", Now)
                     cmd.Parameters.AddWithValue("@SERVERCOMPANYID", SERVERCOMPANYID)
                     cmd.ExecuteNonQuery()
-                    hstblBirimler.Add(dt.Rows(i)("AD"), i + 1)
+                    If hstblBirimler.ContainsKey(dt.Rows(i)("AD")) = False Then hstblBirimler.Add(dt.Rows(i)("AD"), i + 1)
                 Next
                 transaction.Commit()
 
@@ -259,9 +259,6 @@ Public Class DosyaOlustur
         Next
         Dim kmt As String = "EXEC " & sp_Adi
         Dim dt As DataTable = dbl.DT_data(kmt, "MARKET_KASA_RENVILIN")
-        guncelle("TRUNCATE TABLE POS_URUN")
-        guncelle("TRUNCATE TABLE POS_URUNFIYAT")
-        guncelle("TRUNCATE TABLE POS_BARKOD")
         BirimGonder()
         InterConnection.Open()
         Dim transaction As SqlTransaction = InterConnection.BeginTransaction()
@@ -269,6 +266,9 @@ Public Class DosyaOlustur
         Dim urunSql As String = ""
         Dim urunFiyatSql As String = "INSERT INTO POS_URUNFIYAT(URUNID,Stok_Kodu,Sube_No,Fiyat_No,Fiyat,Toptan_Fiyat,Kayit_Tarihi,SERVERCOMPANYID,Birim_No) VALUES "
         Try
+            Call New SqlCommand("TRUNCATE TABLE POS_URUN", InterConnection, transaction).ExecuteNonQuery()
+            Call New SqlCommand("TRUNCATE TABLE POS_URUNFIYAT", InterConnection, transaction).ExecuteNonQuery()
+            Call New SqlCommand("TRUNCATE TABLE POS_BARKOD", InterConnection, transaction).ExecuteNonQuery()
             Dim gonderildiSayac As Integer = 0
             urunSql = ""
             Dim barkodSql As String = ""
@@ -279,6 +279,7 @@ Public Class DosyaOlustur
                 If IsNumeric(dt.Rows(i)("BARKOD").ToString) = False Then
                     Continue For
                 End If
+                dubleBarkodlar.Add(dt.Rows(i)("BARKOD").ToString, dt.Rows(i)("BARKOD").ToString)
 
                 Dim Urun_No As Integer = i + 1
                 Dim stok_kodu As String = dt.Rows(i)("BARKOD")
@@ -539,14 +540,14 @@ Public Class DosyaOlustur
         Dim dt As DataTable = dtDegisenler
 
 
-        guncelle("TRUNCATE TABLE POS_TEKURUN")
-        guncelle("TRUNCATE TABLE POS_TEKURUNFIYAT")
-        guncelle("TRUNCATE TABLE POS_TEKBARKOD")
         BirimGonder()
         InterConnection.Open()
         Dim Barkod As String = ""
         Dim transaction As SqlTransaction = InterConnection.BeginTransaction()
         Try
+            Call New SqlCommand("TRUNCATE TABLE POS_TEKURUN", InterConnection, transaction).ExecuteNonQuery()
+            Call New SqlCommand("TRUNCATE TABLE POS_TEKURUNFIYAT", InterConnection, transaction).ExecuteNonQuery()
+            Call New SqlCommand("TRUNCATE TABLE POS_TEKBARKOD", InterConnection, transaction).ExecuteNonQuery()
             For i As Integer = 0 To dt.Rows.Count - 1
                 If dubleBarkodlar.Contains(dt.Rows(i)("BARKOD").ToString) = False Then
                     'Ürün Tablosu

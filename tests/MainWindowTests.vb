@@ -85,6 +85,9 @@ Partial Public Class MainWindowTests
     Public Sub Urun_sends_products_with_a_price_row_per_branch_and_notes_the_unpriced()
         Seed.Base()
         Seed.Products()
+        ' A second unit named ADET and a second copy of Elma's barcode: each is sent once.
+        Db.Insert("SQL", "STOK_BIRIM", "ID,AD,KARKAS_BIRIM", 4, "ADET", False)
+        Db.Insert("SQL", "STOK_BARKOD", "ID,STOK_STOK_BIRIM,BARKOD", 402, 300, "8690001")
         Dim f = Seed.MainWithTicks(0)
         Ui.Click(f, "URUN")
         Assert.Equal({"İşlem Tamamlandı."}, Ui.Messages)
@@ -112,6 +115,19 @@ Partial Public Class MainWindowTests
         Dim note = Ui.Part(Of ListBox)(f, "gonderimloglari").Items(0).ToString()
         Assert.Contains(note, {before.ToString("dd-MM-yyyy HH:mm"), Now.ToString("dd-MM-yyyy HH:mm")}.Select(Function(t) t & " : Fiyatsız ürün. Armut-KG"))
         Assert.Equal({"8690001:1:12.5"}, Db.Lines("INTERKASA", "SELECT Stok_Kodu,Sube_No,Fiyat FROM POS_URUNFIYAT"))
+    End Sub
+
+    <Fact>
+    Public Sub Urun_that_fails_leaves_the_tills_previous_products()
+        Seed.Base()
+        Seed.Products()
+        ' A product without a tax group has no department, and its insert fails.
+        Db.Insert("SQL", "STOK", "ID,AD,PROMASYON_DISI,AKTIF", 202, "Vergisiz", 0, True)
+        Db.Insert("SQL", "STOK_STOK_BIRIM", "ID,STOK,STOK_BIRIM", 302, 202, 1)
+        Db.Insert("SQL", "STOK_BARKOD", "ID,STOK_STOK_BIRIM,BARKOD", 402, 302, "8690003")
+        Db.Insert("INTERKASA", "POS_URUN", "URUNID,Stok_Kodu", 1, "eski")
+        Ui.Click(Seed.MainWithTicks(0), "URUN")
+        Assert.Equal({"eski"}, Db.Lines("INTERKASA", "SELECT Stok_Kodu FROM POS_URUN"))
     End Sub
 
     <Fact>
