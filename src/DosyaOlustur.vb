@@ -713,7 +713,7 @@ Public Class DosyaOlustur
                 cmd.ExecuteNonQuery()
                 Dim dt As DataTable
                 dt = New DataTable
-                dt = dbl.DT_data("Select ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU", "POS_HIZLI_MENU")
+                dt = dbl.DT_data("Select ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP IS NULL", "POS_HIZLI_MENU")
 
                 For j = 0 To dt.Rows.Count - 1
                     For i = 0 To SicilNo.Count - 1

@@ -26,9 +26,9 @@ Public Class EtiketTuslari
         RpBarkod.DataSource = dtrpSTOK
 
         Dim dt As New DataTable
-        ' Every stored row is read here, grouped or not, and each one is placed by its ID in the
-        ' loop below.
-        dt = BAGLAN.DT_data("SELECT * FROM POS_HIZLI_MENU", "STOK_HIZLI_MENU")
+        ' Only the ungrouped rows, the ones that the save rewrites, are read here, and each one is
+        ' placed by its ID in the loop below.
+        dt = BAGLAN.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP IS NULL", "STOK_HIZLI_MENU")
         ' The 32 empty rows must be bound before the loop, because GetDataRow can only reach rows
         ' that already exist in the view.
         tabloDoldur()

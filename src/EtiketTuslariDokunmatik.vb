@@ -99,7 +99,8 @@ Public Class EtiketTuslariDokunmatik
         For t = 0 To MENUTABLO.Rows.Count - 1
             Dim indexINT As Integer
             indexINT = MENUTABLO.Rows(t)("ID") - 1
-            GRDW.GetDataRow(indexINT)("FK_STOK_BARKOD") = MENUTABLO.Rows(t)("FK_STOK_BARKOD")
+            ' The bound table keeps slot ID n in row n - 1 whatever order the user sorted the grid in.
+            CType(GRD.DataSource, DataTable).Rows(indexINT)("FK_STOK_BARKOD") = MENUTABLO.Rows(t)("FK_STOK_BARKOD")
         Next
     End Sub
 
@@ -253,7 +254,8 @@ Public Class EtiketTuslariDokunmatik
 
     Private Sub BarButtonItem1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem1.ItemClick
         GridEndUpdate()
-        Dim defGRUP As String = GRUPLAR.EditValue.ToString
+        ' Until a group is chosen the slots are those of group 0, as loaded, and are saved there.
+        Dim defGRUP As String = If(GRUPLAR.EditValue, "0").ToString
         Dim veri As New dal
         ' Saving is a full replace: every row of the group is deleted first, and only slots whose
         ' barcode is non-empty are inserted again. Clearing a slot therefore removes its key.

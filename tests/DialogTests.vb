@@ -176,6 +176,7 @@ Public Class DialogTests
         Seed.Products()
         Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD", 1, "8690001")
         Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD", 2, "2790002")
+        Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD,POS_HIZLI_MENU_GRUP", 3, "2790002", 1000)
         Dim f = Seed.MainWithTicks(0, 1)
         Dim shown As String = Nothing
         Ui.OnShown(Of EtiketTuslari)(Sub(d)
@@ -188,7 +189,7 @@ Public Class DialogTests
         Ui.OnShown(Of EtiketTuru)(Sub(d) Ui.Click(d, "Button1"))
         Ui.Click(f, "ETIKETTUSLARI")
         Assert.Equal("32:Elma", shown)
-        Assert.Equal({"1:8690001", "5:8690001"}, Db.Lines("SQL", "SELECT ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU ORDER BY ID"))
+        Assert.Equal({"1:8690001", "3:2790002", "5:8690001"}, Db.Lines("SQL", "SELECT ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU ORDER BY ID"))
         Assert.Equal({"1:Etiket"}, Db.Lines("INTERKASA", "SELECT ID,Grup_Adi FROM POS_ETIKET_GRUP"))
         Assert.Equal({"1:8690001:K001", "1:8690001:K002", "5:8690001:K001", "5:8690001:K002"}, Db.Lines("INTERKASA", "SELECT Tus_No,Barkod,Sicil_No FROM POS_ETIKET ORDER BY Tus_No,Sicil_No"))
         Assert.Equal({RegisterId("K001") & ":251:1", RegisterId("K002") & ":251:1"}, Seed.Messages())
@@ -270,6 +271,30 @@ Public Class DialogTests
         Ui.Click(f, "ETIKET_TUSLARI_DOKUNMATIK_BTN")
         Assert.Equal("Seçilen Kasalar:Ortak", shown)
         Assert.Empty(Seed.Messages())
+    End Sub
+
+    <Fact>
+    Public Sub Dokunmatik_saves_to_group_0_until_a_group_is_chosen_and_fills_slots_by_id_in_a_sorted_grid()
+        Seed.Base()
+        Seed.Products()
+        KeyGroups()
+        Db.Insert("SQL", "POS_HIZLI_MENU", "ID,FK_STOK_BARKOD,POS_HIZLI_MENU_GRUP", 12, "2790002", 1000)
+        Dim f = Seed.MainWithTicks(0)
+        Dim slots As String = Nothing
+        Ui.OnShown(Of EtiketTuslariDokunmatik)(Sub(d)
+                                                   Dim grdw = View(d, "GRDW")
+                                                   grdw.GetDataRow(2)("FK_STOK_BARKOD") = "8690001"
+                                                   Ui.Click(d, "BarButtonItem1")
+                                                   grdw.Columns("ID").SortOrder = DevExpress.Data.ColumnSortOrder.Ascending
+                                                   Ui.Part(Of SearchLookUpEdit)(d, "GRUPLAR").EditValue = 1000
+                                                   slots = String.Join(",", Enumerable.Range(0, grdw.RowCount).Where(Function(h) CStr(grdw.GetRowCellValue(h, "FK_STOK_BARKOD")) <> "").
+                                                       Select(Function(h) grdw.GetRowCellValue(h, "ID") & ":" & grdw.GetRowCellValue(h, "FK_STOK_BARKOD")))
+                                                   Ui.Click(d, "BarButtonItem4")
+                                               End Sub)
+        Ui.Click(f, "ETIKET_TUSLARI_DOKUNMATIK_BTN")
+        Assert.Equal({"Kayıt başarılı"}, Ui.Messages)
+        Assert.Equal({"3:8690001"}, Db.Lines("SQL", "SELECT ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP=0"))
+        Assert.Equal("1:8690001,12:2790002", slots)
     End Sub
 
     <Fact>
