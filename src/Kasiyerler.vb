@@ -20,7 +20,7 @@ Public Class Kasiyerler
         GRDW.Columns("PERSONEL_NO").SortOrder = DevExpress.Data.ColumnSortOrder.Ascending
         For i = 0 To GRDW.RowCount - 1
             Dim personelNo As Integer = Integer.Parse(GRDW.GetDataRow(i).Item("PERSONEL_NO"))
-            Dim sifre As String = GRDW.GetDataRow(i).Item("SIFRE")
+            Dim sifre As String = GRDW.GetDataRow(i).Item("SIFRE").ToString
             If (personelNo <> i + 1) Or Len(sifre) = 0 Then
                 MsgBox("SIRALAMA VEYA ŞİFRE HATALI" & vbCrLf & "Hatalı kasiyer : " & GRDW.GetDataRow(i).Item("AD"))
                 satirHata = True
@@ -58,7 +58,7 @@ Public Class Kasiyerler
         GRDW.Columns("PERSONEL_NO").SortOrder = DevExpress.Data.ColumnSortOrder.Ascending
         For i = 0 To GRDW.RowCount - 1
             Dim personelNo As Integer = Integer.Parse(GRDW.GetDataRow(i).Item("PERSONEL_NO"))
-            Dim sifre As String = GRDW.GetDataRow(i).Item("SIFRE")
+            Dim sifre As String = GRDW.GetDataRow(i).Item("SIFRE").ToString
             If (personelNo <> i + 1) Or Len(sifre) = 0 Then
                 MsgBox("SIRALAMA VEYA ŞİFRE HATALI" & vbCrLf & "Hatalı kasiyer : " & GRDW.GetDataRow(i).Item("AD"))
                 Exit Sub

@@ -139,10 +139,12 @@ Public Class DialogTests
                                       grdw.GetDataRow(1)("PERSONEL_NO") = 2
                                       grdw.GetDataRow(0)("SIFRE") = ""
                                       Ui.Click(d, "BarButtonItem1")
+                                      grdw.GetDataRow(0)("SIFRE") = DBNull.Value
+                                      Ui.Click(d, "BarButtonItem1")
                                       d.Close()
                                   End Sub)
         Ui.Click(f, "KASIYER")
-        Assert.Equal({"SIRALAMA VEYA ŞİFRE HATALI" & vbCrLf & "Hatalı kasiyer : Ali", "SIRALAMA VEYA ŞİFRE HATALI" & vbCrLf & "Hatalı kasiyer : Veli"}, Ui.Messages)
+        Assert.Equal({"Ali", "Veli", "Veli"}.Select(Function(n) "SIRALAMA VEYA ŞİFRE HATALI" & vbCrLf & "Hatalı kasiyer : " & n), Ui.Messages)
         Assert.Equal({"5678"}, Db.Lines("SQL", "SELECT SIFRE FROM CARI_PERSONEL WHERE ID=121"))
         Assert.Empty(Seed.Messages())
     End Sub
