@@ -1176,7 +1176,8 @@ Public Class DosyaOlustur
             InterConnection.Close()
         End Try
 
-        KrediTusuGonder(krediTuslari)
+        Dim krediSonuc As String = KrediTusuGonder(krediTuslari)
+        If sonuc = "1" Then sonuc = krediSonuc
         MesajGonder(6, kasaId)
         Return sonuc
     End Function

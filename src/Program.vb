@@ -343,12 +343,12 @@ Public Class Program
         ' row, either the old one or the new one.
         Dim tran As SqlClient.SqlTransaction = CONN.BeginTransaction
 
-        Dim cmdd As New SqlClient.SqlCommand("DELETE FROM MARKET_INTER_WIN_PROGRAM WHERE SICILNO=@SICILNO", CONN, tran)
-        cmdd.Parameters.AddWithValue("@SICILNO", kasalarSicilNo(0))
-        cmdd.ExecuteNonQuery()
-
-
         Try
+            Dim cmdd As New SqlClient.SqlCommand("DELETE FROM MARKET_INTER_WIN_PROGRAM WHERE SICILNO=@SICILNO", CONN, tran)
+            cmdd.Parameters.AddWithValue("@SICILNO", kasalarSicilNo(0))
+            cmdd.ExecuteNonQuery()
+
+
 			Dim SQL As String = "INSERT INTO MARKET_INTER_WIN_PROGRAM(ID,SICILNO,LIMIT,L1,L2 ,L3 ,L4,L5,L6 ,L7,L8,L9,K1,K2,K3,K4,K5,K6,K7,K8,K9,K10,K11,K12,K13,K14,K15,LK1,LK2,LK3,LK4,LK5,LK6,LK7,LK8,LK9,LK10,LK11,LK12,LK13,LK14,LK15,KM1,KM2,KM3,KM4,KM5,KM6) VALUES(@ID,@SICILNO,@LIMIT,@L1,@L2 ,@L3 ,@L4,@L5,@L6 ,@L7,@L8,@L9,@K1,@K2,@K3,@K4,@K5,@K6,@K7,@K8,@K9,@K10,@K11,@K12,@K13,@K14,@K15,@LK1,@LK2,@LK3,@LK4,@LK5,@LK6,@LK7,@LK8,@LK9,@LK10,@LK11,@LK12,@LK13,@LK14,@LK15,@KM1,@KM2,@KM3,@KM4 ,@KM5,@KM6)"
 			Dim cmd As New SqlCommand(SQL, CONN, tran)
 			cmd.Parameters.AddWithValue("@ID", dbl.Degerver_SEQUNCES("MARKET_INTER_WIN_PROGRAM"))
@@ -414,8 +414,9 @@ Public Class Program
             gonder()
             Me.Close()
         Catch ex As Exception
-            ' Undoes the delete as well, so a failed insert leaves the previous row in place.
-            tran.Rollback()
+            ' Undoes the delete as well, so a failed insert leaves the previous row in place; once
+            ' committed (gonder failed) there is nothing left to undo.
+            If tran.Connection IsNot Nothing Then tran.Rollback()
             MsgBox(ex.Message.ToString)
         Finally
             CONN.Close()
@@ -438,9 +439,9 @@ Public Class Program
         Try
             If MARKET_KASA_TERAZI_win.Rows.Count > 0 Then
                 For index = 1 To 15
-                    ' Only K values at least two characters long count, so keys saved as "" are
-                    ' left out; e.g. K4 = "15" adds entry 4 with the text of LK4 as its value.
-                    If MARKET_KASA_TERAZI_win.Rows(0).Item("K" & index).ToString.Length > 1 Then
+                    ' Only K values that are not empty count, so keys saved as "" are left out;
+                    ' e.g. K4 = "15" adds entry 4 with the text of LK4 as its value.
+                    If MARKET_KASA_TERAZI_win.Rows(0).Item("K" & index).ToString.Length > 0 Then
 						yeniliste.Add(index, MARKET_KASA_TERAZI_win.Rows(0).Item("LK" & index))
 					End If
                 Next

@@ -20,6 +20,7 @@ Public Class DialogTests
         Db.Insert("SQL", "BANKA_POS", "ID,BANKA,LOKASYON,AD,AKTIF", 60, 50, 1, "POS A", True)
         Db.Insert("SQL", "BANKA_POS", "ID,BANKA,LOKASYON,AD,AKTIF", 61, 50, 2, "POS B", True)
         Db.Insert("SQL", "BANKA_POS", "ID,BANKA,LOKASYON,AD,AKTIF", 62, 50, 2, "POS Eski", False)
+        Db.Insert("SQL", "BANKA_POS", "ID,BANKA,LOKASYON,AD,AKTIF", 7, 50, 1, "POS C", True)
         Db.Exec("SQL", "INSERT INTO MARKET_INTER_WIN_PROGRAM(ID,SICILNO,LIMIT,L1,L2,L3,L4,L5,L6,L7,L8,K1,LK1,KM1,KM2,KM3,KM4,KM5,KM6) " &
                 "VALUES(1000,'K002','500','Satır 1','Satır 2','Satır 3','Satır 4','Satır 5','Satır 6','Satır 7','Satır 8','60','Garanti/POS A','Hoş','geldiniz','İyi','günler','Kasa','kapalı')")
     End Sub
@@ -35,6 +36,7 @@ Public Class DialogTests
                                    Ui.Part(Of TextBox)(d, "LIMIT").Text = "750"
                                    View(d, "GridView1").GetDataRow(0)("POS") = "61"
                                    View(d, "GridView1").GetDataRow(2)("POS") = "60"
+                                   View(d, "GridView1").GetDataRow(14)("POS") = "7"
                                    Ui.Click(d, "KAYDET")
                                End Sub)
         Ui.Click(f, "PROGRAMKREDI")
@@ -44,7 +46,7 @@ Public Class DialogTests
         Assert.Equal({"K001:750:Satır 8:Kadıköy:0123456789:garvi.test"}, Db.Lines("INTERKASA", "SELECT Sicil_No,Limit,LOGO_8,VDaire,Mersis_No,Resmi_Web_Site FROM POS_PROGRAM"))
         Assert.Equal({"Hoş:kapalı"}, Db.Lines("INTERKASA", "SELECT Mesaj_1,Mesaj_6 FROM POS_PRGEXTRA"))
         Assert.Equal({"G:27", "G:28", "G:29", "G:30", "A:26", "T:25"}, Db.Lines("INTERKASA", "SELECT Tip,Bayrak FROM POS_TERAZI"))
-        Assert.Equal({"1:Garanti/POS B", "3:Garanti/POS A"}, Db.Lines("INTERKASA", "SELECT Tus_No,Info FROM POS_KREDI ORDER BY Tus_No"))
+        Assert.Equal({"1:Garanti/POS B", "3:Garanti/POS A", "15:Garanti/POS C"}, Db.Lines("INTERKASA", "SELECT Tus_No,Info FROM POS_KREDI ORDER BY Tus_No"))
         Assert.Equal({"1:8", "2:18"}, Db.Lines("INTERKASA", "SELECT Grup_No,Oran FROM POS_VERGI_GRUP ORDER BY Grup_No"))
         Assert.Equal({"2:8:KDV 8:1", "3:18:KDV 18:2"}, Db.Lines("INTERKASA", "SELECT Dep_No,Oran,Ad,Grup_No FROM POS_VERGI ORDER BY Dep_No"))
         Assert.Equal({RegisterId("K001") & ":6:1"}, Seed.Messages())
