@@ -53,15 +53,17 @@ Public Class Kordinat
         End If
         ' Writes the same on-screen values for every register, each in its own transaction, so a
         ' failure on one register leaves the others saved.
+        Dim sonuc As String = "1"
         For i = 0 To kasalar.Count - 1
-            KoordinatKaydet(kasalar.Values(i), tipi)
+            Dim s As String = KoordinatKaydet(kasalar.Values(i), tipi)
+            If s <> "1" Then sonuc = s
         Next
 
         Dim arr As New ArrayList
         For i = 0 To kasalar.Count - 1
             arr.Add(kasalar.Keys(i))
         Next
-        MessageBox.Show("İşlem tamamlandı.")
+        MessageBox.Show(If(sonuc = "1", "İşlem tamamlandı.", sonuc))
         Me.Close()
     End Sub
 
@@ -70,9 +72,11 @@ Public Class Kordinat
 
         ' Loops over the stored type codes 2 through 5 directly, so the current values go to all
         ' four document types and every register ends up with four rows.
+        Dim sonuc As String = "1"
         For secim = 2 To 5
             For i = 0 To kasalar.Count - 1
-                KoordinatKaydet(kasalar.Values(i), secim)
+                Dim s As String = KoordinatKaydet(kasalar.Values(i), secim)
+                If s <> "1" Then sonuc = s
             Next
         Next
 
@@ -80,7 +84,7 @@ Public Class Kordinat
         For i = 0 To kasalar.Count - 1
             arr.Add(kasalar.Keys(i))
         Next
-        MessageBox.Show("İşlem tamamlandı.")
+        MessageBox.Show(If(sonuc = "1", "İşlem tamamlandı.", sonuc))
         Me.Close()
     End Sub
 
@@ -106,7 +110,7 @@ Public Class Kordinat
 
         ' When no row exists for the chosen type, the boxes keep the values shown for the previous
         ' type, and saving then copies those values to the new type.
-        If tablo.Rows.Count > 0 Then
+        If Not IsNothing(tablo) AndAlso tablo.Rows.Count > 0 Then
             X1.Text = tablo.Rows(0).Item("X1")
             Y1.Text = tablo.Rows(0).Item("Y1")
             X2.Text = tablo.Rows(0).Item("X2")
@@ -169,11 +173,13 @@ Public Class Kordinat
 
         Dim tablo As New DataTable
         tablo = DT_data_Inter("SELECT CASHREGISTERNO,REGISTERCODE FROM SERVER_CASHREGISTER", "SERVER_CASHREGISTER")
-        For i = 0 To tablo.Rows.Count - 1
-            ' Hashtable.Add throws on a repeated CASHREGISTERNO, which would end the load with
-            ' only part of the registers added.
-            kasalar.Add(tablo.Rows(i).Item("CASHREGISTERNO"), tablo.Rows(i).Item("REGISTERCODE"))
-        Next
+        If Not IsNothing(tablo) Then
+            For i = 0 To tablo.Rows.Count - 1
+                ' Hashtable.Add throws on a repeated CASHREGISTERNO, which would end the load with
+                ' only part of the registers added.
+                kasalar.Add(tablo.Rows(i).Item("CASHREGISTERNO"), tablo.Rows(i).Item("REGISTERCODE"))
+            Next
+        End If
     End Sub
 
 
@@ -275,7 +281,7 @@ Public Class Kordinat
             Dim myTrans As SqlTransaction = InterConnection.BeginTransaction()
             Try
                 Dim strSql As String = String.Empty
-                strSql = "INSERT INTO SERVER_MESSAGE(SERVERCASHREGISTERID,CODE,DATECREATED,SESSIONIDCREATED,STATUS,ISDELETED,CASHREGISTERNO) VALUES(@SERVERCASHREGISTERID,@CODE,@DATECREATED,@SESSIONIDCREATED,@STATUS,@ISDELETED,@CASHREGISTERNO)"
+                strSql = "INSERT INTO SERVER_MESSAGE(SERVERCASHREGISTERID,CODE,DATECREATED,SESSIONIDCREATED,STATUS,ISDELETED,CASHREGISTERNO) VALUES(@SERVERCASHREGISTERID,@CODE,@DATECREATED,@SESSIONIDCREATED,@STATUS,@ISDELETED,@CASHREGISTERNO);SELECT SCOPE_IDENTITY()"
                 Dim SQLCommand As New SqlCommand(strSql, InterConnection, myTrans)
                 SQLCommand.Parameters.AddWithValue("@SERVERCASHREGISTERID", kasaNo(i))
                 SQLCommand.Parameters.AddWithValue("@CODE", Mesajkodu)
@@ -286,6 +292,7 @@ Public Class Kordinat
                 SQLCommand.Parameters.AddWithValue("@CASHREGISTERNO", kasaNo(i))
                 Dim mesajid As Integer = SQLCommand.ExecuteScalar()
                 mesajlar = mesajlar & "," & mesajid
+                myTrans.Commit()
             Catch ex As Exception
             Finally
                 InterConnection.Close()
