@@ -401,9 +401,9 @@ Public Class Form1
         dtKasalar = dal.DT_data("select KASA_NO,DOSYA_YOLU,BK_KASA_AD,TR_LOKASYON  FROM MARKET_KASA_TERAZI WHERE MARKET_KASA_TERAZI_MARKALARI=105", "MARKET_KASA_TERAZI_MARKALARI")
         Dim hsKasalar As New Hashtable
         For i = 0 To dtKasalar.Rows.Count - 1
-            ' Hashtable.Add throws on a duplicate key, so two rows with the same KASA_NO stop the
-            ' loop with an exception.
-            hsKasalar.Add(dtKasalar.Rows(i)("KASA_NO"), dtKasalar.Rows(i)("DOSYA_YOLU"))
+            ' Of two rows with the same KASA_NO only the first is kept, as the till server holds
+            ' one register per number.
+            If hsKasalar.ContainsKey(dtKasalar.Rows(i)("KASA_NO")) = False Then hsKasalar.Add(dtKasalar.Rows(i)("KASA_NO"), dtKasalar.Rows(i)("DOSYA_YOLU"))
         Next
         Dim donen As String = olustur.KasaEkle(hsKasalar)
         SplashScreenManager.CloseForm()

@@ -158,6 +158,7 @@ Partial Public Class MainWindowTests
     Public Sub Kasa_ekle_adds_the_registers_the_till_server_lacks_by_number_or_code()
         Seed.Base()
         Db.Insert("SQL", "MARKET_KASA_TERAZI", "KASA_NO,DOSYA_YOLU,TR_LOKASYON,MARKET_KASA_TERAZI_MARKALARI", 3, "K003", 1, 105)
+        Db.Insert("SQL", "MARKET_KASA_TERAZI", "KASA_NO,DOSYA_YOLU,TR_LOKASYON,MARKET_KASA_TERAZI_MARKALARI", 3, "K005", 1, 105)
         Db.Insert("SQL", "MARKET_KASA_TERAZI", "KASA_NO,DOSYA_YOLU,TR_LOKASYON,MARKET_KASA_TERAZI_MARKALARI", 4, "K001", 1, 105)
         Db.Exec("SQL", "UPDATE MARKET_KASA_TERAZI SET DOSYA_YOLU='K002-YENI' WHERE KASA_NO=2")
         Dim f = Seed.MainWithTicks()
