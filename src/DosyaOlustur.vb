@@ -41,7 +41,8 @@ Public Class DosyaOlustur
                 Dim firmaAd As String = dt.Rows(0)("AD")
                 Dim VERGI_DAIRESI As String = dt.Rows(0)("VERGI_DAIRESI")
                 Dim VERGI_NUMARASI As String = dt.Rows(0)("VERGI_NUMARASI")
-                SERVERCOMPANYID = CInt(FirmaEkle(firmaAd, VERGI_DAIRESI, VERGI_NUMARASI))
+                Dim firmaSonuc As String = FirmaEkle(firmaAd, VERGI_DAIRESI, VERGI_NUMARASI)
+                If IsNumeric(firmaSonuc) Then SERVERCOMPANYID = CInt(firmaSonuc) Else MsgBox(firmaSonuc)
 
             End If
         End Using
@@ -118,12 +119,12 @@ Public Class DosyaOlustur
         InterConnection.Open()
         Dim transaction As SqlTransaction = InterConnection.BeginTransaction
         Using dt As DataTable = dbl.DT_data("SELECT ID,AD,KDV_PAREKENDE,KASA_DEPARTMAN_NO FROM STOK_VERGI", "STOK_VERGI")
-            Dim cmdsl As New SqlCommand("TRUNCATE TABLE POS_VERGI", InterConnection, transaction)
-            cmdsl.ExecuteNonQuery()
-            Dim cmd1 As New SqlCommand("TRUNCATE TABLE POS_VERGI_GRUP", InterConnection, transaction)
-            cmd1.ExecuteNonQuery()
-
             Try
+                Dim cmdsl As New SqlCommand("TRUNCATE TABLE POS_VERGI", InterConnection, transaction)
+                cmdsl.ExecuteNonQuery()
+                Dim cmd1 As New SqlCommand("TRUNCATE TABLE POS_VERGI_GRUP", InterConnection, transaction)
+                cmd1.ExecuteNonQuery()
+
                 Using dtGrup As DataTable = dbl.DT_data("SELECT KDV_PAREKENDE FROM STOK_VERGI GROUP BY KDV_PAREKENDE", "STOK_VERGI")
 
                     For i = 0 To dtGrup.Rows.Count - 1
@@ -987,7 +988,7 @@ Public Class DosyaOlustur
                             Dim cmd2 As New SqlCommand(kmt2, InterConnection, transaction)
                             cmd2.Parameters.AddWithValue("@Kasiyer_No", kasiyerNo)
                             cmd2.Parameters.AddWithValue("@Kasa_No", dt1.Rows(x)("CASHREGISTERNO").ToString)
-                            cmd2.Parameters.AddWithValue("@Kayit_Tarihi", 1)
+                            cmd2.Parameters.AddWithValue("@Kayit_Tarihi", Now)
                             cmd2.Parameters.AddWithValue("@SERVERCOMPANYID", SERVERCOMPANYID)
                             cmd2.ExecuteNonQuery()
                         Next
@@ -1221,7 +1222,7 @@ Public Class DosyaOlustur
     Public Function FirmaEkle(ByVal FirmaAdi As String, ByVal VergiDairesi As String, VergiNo As String) As String
         Dim sonuc As String = "1"
         Using dt As DataTable = DT_data_Inter("SELECT * FROM SERVER_COMPANY", "SERVER_COMPANY")
-            If IsNothing(dt) = True Or dt.Rows.Count = 0 Then
+            If IsNothing(dt) = True OrElse dt.Rows.Count = 0 Then
                 InterConnection.Open()
                 Dim Transaction As SqlTransaction = InterConnection.BeginTransaction()
                 Try
@@ -1373,6 +1374,7 @@ Public Class DosyaOlustur
                 Transaction.Commit()
             Catch ex As Exception
                 Transaction.Rollback()
+                MsgBox(ex.Message.ToString)
             Finally
                 InterConnection.Close()
             End Try
@@ -1404,6 +1406,7 @@ Public Class DosyaOlustur
             Transaction.Commit()
         Catch ex As Exception
             Transaction.Rollback()
+            MsgBox(ex.Message.ToString)
         Finally
             InterConnection.Close()
         End Try
