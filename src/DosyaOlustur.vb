@@ -39,8 +39,6 @@ Public Class DosyaOlustur
                 SERVERCOMPANYID = dt1.Rows(0)("SERVERCOMPANYID")
             Else
                 Dim firmaAd As String = dt.Rows(0)("AD")
-                Dim VERGI_DAIRESI As String = dt.Rows(0)("VERGI_DAIRESI")
-                Dim VERGI_NUMARASI As String = dt.Rows(0)("VERGI_NUMARASI")
                 Dim firmaSonuc As String = FirmaEkle(firmaAd, VERGI_DAIRESI, VERGI_NUMARASI)
                 If IsNumeric(firmaSonuc) Then SERVERCOMPANYID = CInt(firmaSonuc) Else MsgBox(firmaSonuc)
 
@@ -171,7 +169,6 @@ Public Class DosyaOlustur
         Return sonuc
     End Function
     Private Function BirimGonder() As String
-        Dim kasaId As ArrayList = New ArrayList
         guncelle("TRUNCATE TABLE POS_BIRIM")
         Dim sonuc As String = "1"
         hstblBirimler.Clear()
@@ -221,20 +218,13 @@ Public Class DosyaOlustur
     End Function
     Public Function UrunGonder(kasaId As ArrayList, kasalarSicilNo As ArrayList, ByRef listbox As ListBox) As String
         Dim EklendiMi As Integer = 0
-        Dim stoklokasyonEkleResult As Integer
         Dim sp_Adi As String = "MARKET_KASA_RENVILIN"
         Dim dtSube As DataTable = dbl.DT_data("SELECT DISTINCT KT_SUBE_NO FROM LOKASYON WHERE ISNUMERIC(KT_SUBE_NO)=1 AND KT_SUBE_NO>0", "LOKASYON")
-        Dim bolunecekCok As Integer = 1
+        Dim subeSayisi As Integer = 1
         If dtSube.Rows.Count > 0 Then
-            bolunecekCok = dtSube.Rows.Count
+            subeSayisi = dtSube.Rows.Count
         End If
-        Dim deger_(bolunecekCok - 1) As String
-        Dim fiyatlar As String = "'0'"
-        Dim kasaDizisi As String
-        Dim kasaDizisiIndex As Integer = 0
-        For kasaDizisiIndex = 0 To kasalarSicilNo.Count - 1
-            fiyatlar = fiyatlar & ",'" & kasalarSicilNo(kasaDizisiIndex) & "'"
-        Next
+        Dim fiyatSqlleri(subeSayisi - 1) As String
 
 
         Dim dubleBarkodlar As New Hashtable
@@ -333,10 +323,10 @@ Public Class DosyaOlustur
                     urunSql = "INSERT INTO POS_URUN(URUNID,Stok_Kodu,PLUNO,Urun_Adi,Dep_No,Birim,Tart,Fiyat_No,Toptan_Dep,Promosuz,Puansiz,Gecerlilik,Ind_Flag ,Ind_Oran,Birim_No,Secim_Flags,SERVERCOMPANYID,Kayit_Tarihi,MaksIndOran) VALUES "
                     barkodSql = "INSERT INTO POS_BARKOD(Barkod,Stok_Kodu,Tart,Birim_No,Kayit_Tarihi,SERVERCOMPANYID,Secim_Flags) VALUES "
                     If dtSube.Rows.Count = 0 Then
-                        deger_(0) = urunFiyatSql
+                        fiyatSqlleri(0) = urunFiyatSql
                     Else
                         For kolon = 0 To dtSube.Rows.Count - 1
-                            deger_(kolon) = urunFiyatSql
+                            fiyatSqlleri(kolon) = urunFiyatSql
                         Next
                     End If
 
@@ -354,7 +344,7 @@ Public Class DosyaOlustur
                         End If
 
                         Dim FiyatMetin As String = Fiyat.ToString("#0.#000000").Replace(",", ".")
-                        deger_(0) = deger_(0) & "(" & Urun_No & ",'" & stok_kodu & "',1,1," & FiyatMetin & "," & FiyatMetin & " ,'" & Kayit_Tarihi & "'," & SERVERCOMPANYID & "," & Birim_No & "),"
+                        fiyatSqlleri(0) = fiyatSqlleri(0) & "(" & Urun_No & ",'" & stok_kodu & "',1,1," & FiyatMetin & "," & FiyatMetin & " ,'" & Kayit_Tarihi & "'," & SERVERCOMPANYID & "," & Birim_No & "),"
                     Catch ex As Exception
                         listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy HH:mm") & " : Fiyatsız ürün. " & Urun_Adi & "-" & Birim)
                         EklendiMi = 1
@@ -369,7 +359,7 @@ Public Class DosyaOlustur
                                 Throw New ArgumentException("Parameter cannot be null", "original")
                             End If
                             Dim fiyatMetin As String = fiyat.ToString("#0.#000000").Replace(",", ".")
-                            deger_(kolon) = deger_(kolon) & "(" & Urun_No & ",'" & stok_kodu & "'," & dtSube.Rows(kolon)("KT_SUBE_NO") & ",1," & fiyatMetin & "," & fiyatMetin & " ,'" & Kayit_Tarihi & "'," & SERVERCOMPANYID & "," & Birim_No & "),"
+                            fiyatSqlleri(kolon) = fiyatSqlleri(kolon) & "(" & Urun_No & ",'" & stok_kodu & "'," & dtSube.Rows(kolon)("KT_SUBE_NO") & ",1," & fiyatMetin & "," & fiyatMetin & " ,'" & Kayit_Tarihi & "'," & SERVERCOMPANYID & "," & Birim_No & "),"
                         Catch ex As Exception
                             listbox.Items.Add(DateTime.Now.ToString("dd-MM-yyyy HH:mm") & " : Fiyatsız ürün - " & Urun_Adi & "-" & Birim)
                             EklendiMi = 1
@@ -389,13 +379,13 @@ Public Class DosyaOlustur
 
                     urunInsert.ExecuteNonQuery()
                     barkodInsert.ExecuteNonQuery()
-                    For d As Integer = 0 To deger_.Count - 1
-                        If deger_(d).Equals(urunFiyatSql) Then
+                    For d As Integer = 0 To fiyatSqlleri.Count - 1
+                        If fiyatSqlleri(d).Equals(urunFiyatSql) Then
                             Continue For
                         End If
 
-                        deger_(d) = deger_(d).Substring(0, deger_(d).Length - 1)
-                        Dim cmd As New SqlCommand(deger_(d), InterConnection, transaction)
+                        fiyatSqlleri(d) = fiyatSqlleri(d).Substring(0, fiyatSqlleri(d).Length - 1)
+                        Dim cmd As New SqlCommand(fiyatSqlleri(d), InterConnection, transaction)
                         cmd.CommandTimeout = 0
                         cmd.ExecuteNonQuery()
                     Next
@@ -414,12 +404,12 @@ Public Class DosyaOlustur
                 barkodInsert.CommandTimeout = 0
                 urunInsert.ExecuteNonQuery()
                 barkodInsert.ExecuteNonQuery()
-                For d As Integer = 0 To deger_.Count - 1
-                    If deger_(d).Equals(urunFiyatSql) Then
+                For d As Integer = 0 To fiyatSqlleri.Count - 1
+                    If fiyatSqlleri(d).Equals(urunFiyatSql) Then
                         Continue For
                     End If
-                    deger_(d) = deger_(d).Substring(0, deger_(d).Length - 1)
-                    Dim cmd As New SqlCommand(deger_(d), InterConnection, transaction)
+                    fiyatSqlleri(d) = fiyatSqlleri(d).Substring(0, fiyatSqlleri(d).Length - 1)
+                    Dim cmd As New SqlCommand(fiyatSqlleri(d), InterConnection, transaction)
                     cmd.CommandTimeout = 0
                     cmd.ExecuteNonQuery()
                 Next
@@ -449,7 +439,7 @@ Public Class DosyaOlustur
         End If
 
     End Function
-    Friend Function SendFastButtonsToErp12PosMenu(ByVal SicilNo As ArrayList, kasaId As ArrayList) As String
+    Friend Function SendFastButtonsFromErp12PosMenu(ByVal SicilNo As ArrayList, kasaId As ArrayList) As String
         Dim Kasa As New ArrayList
         Dim sonuc As String = "1"
         guncelle("TRUNCATE TABLE POS_ETIKET_GRUP")
@@ -465,8 +455,7 @@ Public Class DosyaOlustur
             cmd.ExecuteNonQuery()
             For i = 0 To SicilNo.Count - 1
 
-                Dim dt As New DataTable
-                dt = dbl.DT_data("SELECT ROW_NUMBER() OVER (ORDER BY D.ID) AS ID, D.FK_STOK_BARKOD_HM AS FK_STOK_BARKOD FROM POS_MENU M INNER JOIN POS_MENU_DETAY D ON M.ID=D.POS_MENU INNER JOIN PC_AD P ON P.ID=M.PC_AD WHERE P.AD='" + Replace(SicilNo(i), "'", "''") + "' ORDER BY D.ID", "POS_MENU")
+                Dim dt As DataTable = dbl.DT_data("SELECT ROW_NUMBER() OVER (ORDER BY D.ID) AS ID, D.FK_STOK_BARKOD_HM AS FK_STOK_BARKOD FROM POS_MENU M INNER JOIN POS_MENU_DETAY D ON M.ID=D.POS_MENU INNER JOIN PC_AD P ON P.ID=M.PC_AD WHERE P.AD='" + Replace(SicilNo(i), "'", "''") + "' ORDER BY D.ID", "POS_MENU")
                 If dt Is Nothing = False Then
                     For j = 0 To dt.Rows.Count - 1
                         sql = "INSERT INTO POS_ETIKET(SERVERCOMPANYID,Grup_ID,Tus_No,Barkod,Sube_No,Sicil_No) VALUES(@SERVERCOMPANYID,@Grup_ID,@Tus_No,@Barkod,@Sube_No,@Sicil_No)"
@@ -501,19 +490,12 @@ Public Class DosyaOlustur
     Public Function TekUrunGonder(kasaId As ArrayList, kasalarSicilNo As ArrayList, tarihli As Integer, bastar As String, bittar As String, ByRef listbox As ListBox, ByRef dtDegisenler As DataTable) As String
 
         Dim EklendiMi As Integer = 0
-        Dim stoklokasyonEkleResult As Integer
-        Dim fiyatlar As String = "'0'"
-        Dim kasaDizisi As String
-        Dim kasaDizisiIndex As Integer = 0
-        For kasaDizisiIndex = 0 To kasalarSicilNo.Count - 1
-            fiyatlar = fiyatlar & ",'" & kasalarSicilNo(kasaDizisiIndex) & "'"
-        Next
 
 
         Dim dtSube As DataTable = dbl.DT_data("SELECT DISTINCT KT_SUBE_NO FROM LOKASYON WHERE ISNUMERIC(KT_SUBE_NO)=1 AND KT_SUBE_NO>0", "LOKASYON")
-        Dim bolunecekCok As Integer = 1
+        Dim subeSayisi As Integer = 1
         If dtSube.Rows.Count > 0 Then
-            bolunecekCok = dtSube.Rows.Count
+            subeSayisi = dtSube.Rows.Count
         End If
 
         Dim dubleBarkodlar As New Hashtable
@@ -712,9 +694,7 @@ Public Class DosyaOlustur
                 cmd.Parameters.AddWithValue("@Grup_Adi", "Etiket")
                 cmd.Parameters.AddWithValue("@Grup_Sira", 1)
                 cmd.ExecuteNonQuery()
-                Dim dt As DataTable
-                dt = New DataTable
-                dt = dbl.DT_data("Select ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP IS NULL", "POS_HIZLI_MENU")
+                Dim dt As DataTable = dbl.DT_data("Select ID,FK_STOK_BARKOD FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP IS NULL", "POS_HIZLI_MENU")
 
                 For j = 0 To dt.Rows.Count - 1
                     For i = 0 To SicilNo.Count - 1
@@ -754,13 +734,10 @@ Public Class DosyaOlustur
                 Dim Sql1 As String = "INSERT INTO POS_ETIKET_GRUP(ID,Grup_Adi,Grup_Sira) VALUES(@ID,@Grup_Adi,@Grup_Sira)"
                 Dim comand1 As New SqlCommand(Sql1, InterConnection, transaction1)
                 comand1.Parameters.AddWithValue("@ID", i + 1)
-                Dim name As String = dt1.Rows(i)("AD")
                 comand1.Parameters.AddWithValue("@Grup_Adi", Mid(dt1.Rows(i)("AD"), 1, 20))
                 comand1.Parameters.AddWithValue("@Grup_Sira", i + 1)
                 comand1.ExecuteNonQuery()
-                Dim dt As DataTable
-                dt = New DataTable
-                dt = dbl.DT_data("Select TOP (100) STOK.AD, STOK_BARKOD.BARKOD FROM STOK INNER JOIN STOK_STOK_BIRIM On STOK.ID = STOK_STOK_BIRIM.STOK INNER JOIN STOK_BARKOD On STOK_STOK_BIRIM.ID = STOK_BARKOD.STOK_STOK_BIRIM WHERE STOK.KISAYOL =1 And STOK.STOK_GRUP = " + dt1.Rows(i)("ID").ToString, "STOK_BARKOD")
+                Dim dt As DataTable = dbl.DT_data("Select TOP (100) STOK.AD, STOK_BARKOD.BARKOD FROM STOK INNER JOIN STOK_STOK_BIRIM On STOK.ID = STOK_STOK_BIRIM.STOK INNER JOIN STOK_BARKOD On STOK_STOK_BIRIM.ID = STOK_BARKOD.STOK_STOK_BIRIM WHERE STOK.KISAYOL =1 And STOK.STOK_GRUP = " + dt1.Rows(i)("ID").ToString, "STOK_BARKOD")
 
                 For j = 0 To dt.Rows.Count - 1
                     For i1 = 0 To SicilNo.Count - 1
@@ -794,8 +771,7 @@ Public Class DosyaOlustur
         If SicilNo.Count = 1 Then
             sicil = SicilNo(0)
         End If
-        Dim dt As New DataTable
-        dt = dbl.DT_data("Select ID,AD FROM POS_HIZLI_MENU_GRUP WHERE SICILNO='" & Replace(sicil, "'", "''") & "'", "tablo")
+        Dim dt As DataTable = dbl.DT_data("Select ID,AD FROM POS_HIZLI_MENU_GRUP WHERE SICILNO='" & Replace(sicil, "'", "''") & "'", "tablo")
 
         InterConnection.Open()
         Dim transaction1 As SqlTransaction = InterConnection.BeginTransaction
@@ -808,8 +784,7 @@ Public Class DosyaOlustur
                 comand1.Parameters.AddWithValue("@Grup_Sira", 1)
                 comand1.ExecuteNonQuery()
 
-                Dim dt1 As New DataTable
-                dt1 = dbl.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP='" & dt.Rows(i)("ID") & "'", "tablo")
+                Dim dt1 As DataTable = dbl.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP='" & dt.Rows(i)("ID") & "'", "tablo")
                 For j = 0 To dt1.Rows.Count - 1
                     Dim sql As String = "INSERT INTO POS_ETIKET(SERVERCOMPANYID,Grup_ID,Tus_No,Barkod,Sube_No,Sicil_No) VALUES(@SERVERCOMPANYID,@Grup_ID,@Tus_No,@Barkod,@Sube_No,@Sicil_No)"
                     Dim comand As New SqlCommand(sql, InterConnection, transaction1)
@@ -845,7 +820,7 @@ Public Class DosyaOlustur
         Dim kmt As String
         InterConnection.Open()
         Dim transaction As SqlTransaction = InterConnection.BeginTransaction()
-        Dim kontrolIndeks As DataRow
+        Dim kontrolSatiri As DataRow
         kmt = "SELECT DISTINCT CARI.ID,CARI.AD, CARI_PERAKENDE.KARTNO, CARI.ISKONTO, CARI.STOK_FIYAT_AD, CARI.VERGI_NUMARASI, CARI.VERGI_DAIRESI, CARI.EMAIL,CARI.WEB,CARI_ADRES_W.ADRES,CARI_ADRES_W.ILCE,CARI_ADRES_W.IL,CARI_ADRES.TELEFON, CARI_ADRES.TELEFON_CEP FROM CARI_PERAKENDE INNER JOIN CARI ON CARI_PERAKENDE.CARI = CARI.ID INNER JOIN CARI_ADRES_W ON CARI.ID = CARI_ADRES_W.ID INNER JOIN CARI_ADRES ON CARI.ID = CARI_ADRES.CARI  WHERE (CARI_PERAKENDE.KARTNO <> '')"
 
         Using dt As DataTable = dbl.DT_data(kmt, "CARI")
@@ -853,7 +828,7 @@ Public Class DosyaOlustur
                 Dim eklenmisKisiler As Hashtable = New Hashtable
 
                 For i = 0 To dt.Rows.Count - 1
-                    kontrolIndeks = dt.Rows(i)
+                    kontrolSatiri = dt.Rows(i)
                     If eklenmisKisiler.Contains(dt.Rows(i)("KARTNO").ToString) = True Then
                         Continue For
                     End If
@@ -902,7 +877,7 @@ Public Class DosyaOlustur
                 transaction.Commit()
             Catch ex As Exception
                 transaction.Rollback()
-                sonuc = ex.Message.ToString & vbNewLine & kontrolIndeks(1)
+                sonuc = ex.Message.ToString & vbNewLine & kontrolSatiri(1)
             Finally
                 InterConnection.Close()
                 MesajGonder(8, kasaId)
@@ -934,8 +909,7 @@ Public Class DosyaOlustur
                     cmd.Parameters.AddWithValue("@Anahtar", 3)
                     cmd.Parameters.AddWithValue("@AnahtarGirisZorunlu", 0)
                     cmd.Parameters.AddWithValue("@MaksIndOran", CInt(dt.Rows(i)("POS_ISKONTO_UST_LIMIT")).ToString)
-                    Dim yetkiSiralari As DataTable = New DataTable
-                    yetkiSiralari = dbl.DT_data("SELECT * FROM MARKET_KASA_YETKI WHERE YETKI_KODU='" & Replace(dt.Rows(i)("YETKI").ToString, "'", "''") & "'", "POS_KASIYERYETKI")
+                    Dim yetkiSiralari As DataTable = dbl.DT_data("SELECT * FROM MARKET_KASA_YETKI WHERE YETKI_KODU='" & Replace(dt.Rows(i)("YETKI").ToString, "'", "''") & "'", "POS_KASIYERYETKI")
 
                     Dim yetkiYapabilirMi As String = "1-2-3-4-5-6-7-8-9-11-13-14-15-16-17-18-20-22-23-24-26-27-28-29-30-31-32-33-34-36-37-38-39-40-41-42-43-44-45-46-47-48-49-50-51-52-53-54-55-56-57-58"
 
@@ -1009,17 +983,17 @@ Public Class DosyaOlustur
 
         Return sonuc
     End Function
-    Private Function EncryptData(ByVal encryptData__1 As String, ByVal sKey As String, Optional ByRef errorOccured As Boolean = False, Optional ByRef errorMessage As String = "") As String
+    Private Function EncryptData(ByVal plainText As String, ByVal sKey As String, Optional ByRef errorOccured As Boolean = False, Optional ByRef errorMessage As String = "") As String
         errorOccured = False
-        errorMessage = [String].Empty
-        Dim encryptDataBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(encryptData__1)
+        errorMessage = String.Empty
+        Dim encryptDataBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(plainText)
 
         Try
             Dim md5 = New MD5CryptoServiceProvider()
-            Dim key__2 As Byte() = md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(sKey))
+            Dim keyBytes As Byte() = md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(sKey))
             md5.Clear()
 
-            Dim tripleDES = New TripleDESCryptoServiceProvider() With {.Key = key__2, .Mode = CipherMode.ECB, .Padding = PaddingMode.PKCS7}
+            Dim tripleDES = New TripleDESCryptoServiceProvider() With {.Key = keyBytes, .Mode = CipherMode.ECB, .Padding = PaddingMode.PKCS7}
             Dim transform As ICryptoTransform = tripleDES.CreateEncryptor()
 
             Dim bytes As Byte() = transform.TransformFinalBlock(encryptDataBytes, 0, encryptDataBytes.Length)
@@ -1029,7 +1003,7 @@ Public Class DosyaOlustur
         Catch ex As System.Exception
             errorOccured = True
             errorMessage = ex.Message
-            Return [String].Empty
+            Return String.Empty
         End Try
     End Function
     Private Function CalculateHash(ByVal values As String) As String

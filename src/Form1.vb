@@ -74,15 +74,15 @@ Public Class Form1
             End If
 
             mesajlar = "0"
-            Dim dt As New DataTable
-            Dim dt2 As New DataTable
-            Dim dtsubeler As New DataTable
+            Dim dt As DataTable
+            Dim dt2 As DataTable
+            Dim dtCariGruplar As DataTable
             Dim tkiKasa As New dal
             ' Maps each register code (DOSYA_YOLU, aliased SICILNO) to its location name; it is
             ' used below to label and filter the INTERKASA registers.
             dt2 = tkiKasa.DT_data("Select K.DOSYA_YOLU AS SICILNO,L.AD AS LOKASYON FROM MARKET_KASA_TERAZI K,LOKASYON L WHERE K.TR_LOKASYON=L.ID AND K.MARKET_KASA_TERAZI_MARKALARI=105" & SQLSUBE, "LOKASYON")
-            dtsubeler = tkiKasa.DT_data("SELECT ID,AD FROM CARI_GRUP WHERE USTID=0", "CARI_GRUP")
-            LookUpEdit1.Properties.DataSource = dtsubeler
+            dtCariGruplar = tkiKasa.DT_data("SELECT ID,AD FROM CARI_GRUP WHERE USTID=0", "CARI_GRUP")
+            LookUpEdit1.Properties.DataSource = dtCariGruplar
             LookUpEdit1.ItemIndex = 0
             ' REGISTERCODE is read twice so that LOKASYON starts as the register code and can be
             ' overwritten in place with the location name.
@@ -159,8 +159,7 @@ Public Class Form1
 
     Private Sub DepartmanEkle_Click(sender As Object, e As EventArgs)
         secilenKasalar()
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
 
         Dim donen As String = olustur.DepartmanGonder(kasalar)
         SplashScreenManager.CloseForm()
@@ -178,8 +177,7 @@ Public Class Form1
     Private Sub ProgramKredi_Click(sender As Object, e As EventArgs)
         secilenKasalar()
 
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         Dim Prog As Program
         Prog = New Program
         Prog.kasalarSicilNo = kasalarSicilNo
@@ -192,19 +190,16 @@ Public Class Form1
     ''' exception yields Nothing instead of propagating.
     ''' </summary>
     Function DT_data_Inter(ByVal SQL As String, ByVal Tablo As String) As DataTable
-        Dim DT As DataTable
         Try
             InterConnection.Open()
-            Dim Sql_STR As New SqlCommand(SQL, InterConnection)
-            Dim Da As New SqlDataAdapter(Sql_STR)
+            Dim cmd As New SqlCommand(SQL, InterConnection)
+            Dim Da As New SqlDataAdapter(cmd)
             Dim cb As New SqlCommandBuilder(Da)
             Dim DS As New DataSet
             Da.Fill(DS, Tablo)
-            DT = DS.Tables(Tablo)
-            Return DT
+            Return DS.Tables(Tablo)
         Catch ex As Exception
-            DT = Nothing
-            Return DT
+            Return Nothing
         Finally
             InterConnection.Close()
         End Try
@@ -214,11 +209,9 @@ Public Class Form1
     ''' and binding them to DataGridView1.
     ''' </summary>
     Private Sub ThreadTask()
-        Dim ran As New Random
         While True
             Dim SQL As String = "SELECT C.CASHREGISTERNO,C.REGISTERCODE,M.STATUS  FROM SERVER_MESSAGE M,SERVER_CASHREGISTER C WHERE M.SERVERCASHREGISTERID=C.SERVERCASHREGISTERID AND M.SERVERMESSAGEID IN (" & mesajlar & ")"
-            Dim dt As New DataTable
-            dt = DT_data_Inter(SQL, "MESAJ")
+            Dim dt As DataTable = DT_data_Inter(SQL, "MESAJ")
             DataGridView1.DataSource = dt
             Thread.Sleep(5000)
         End While
@@ -229,7 +222,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         If mesajlar.Length > 1 Then
-            Dim dt As New DataTable
+            Dim dt As DataTable
             ' Translates status codes 1 to 5 into readable text; the left joins keep messages with
             ' no response or no register row, and ISNULL shows an empty error column when no
             ' response exists.
@@ -266,8 +259,7 @@ Public Class Form1
 
     Private Sub CARI_Click(sender As Object, e As EventArgs) Handles CARI.Click
         secilenKasalar()
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         Dim donen As String = olustur.CariGonder(kasalar)
         SplashScreenManager.CloseForm()
 
@@ -286,8 +278,7 @@ Public Class Form1
     Private Sub PROGRAMKREDI_Click_1(sender As Object, e As EventArgs) Handles PROGRAMKREDI.Click
         secilenKasalar()
         If kasalarSicilNo.Count = 1 Then
-            Dim prgs As System.Type = GetType(WaitForm1)
-            SplashScreenManager.ShowForm(prgs)
+            SplashScreenManager.ShowForm(GetType(WaitForm1))
             Dim Prog As Program
             Prog = New Program
             Prog.kasalarSicilNo = kasalarSicilNo
@@ -303,8 +294,7 @@ Public Class Form1
 
     Private Sub YEMEKCEKIFIRMALARI_Click(sender As Object, e As EventArgs) Handles YEMEKCEKIFIRMALARI.Click
         secilenKasalar()
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         ' EditValue is the ID of the chosen top-level CARI_GRUP row (ValueMember "ID"); Form1_Load
         ' preselects the first row.
         Dim donen As String = olustur.YemekFirmasiGonder(LookUpEdit1.EditValue.ToString, kasalar)
@@ -322,8 +312,7 @@ Public Class Form1
     Private Sub URUN_Click(sender As Object, e As EventArgs) Handles URUN.Click
         secilenKasalar()
 
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         Dim sonuc As String = String.Empty
         ' Cleared before the send so the log tab shows only the notes from this run.
         gonderimloglari.Items.Clear()
@@ -353,8 +342,7 @@ Public Class Form1
         tck.ShowDialog()
         If tck.durum = 1 Then
             secilenKasalar()
-            Dim prgs As System.Type = GetType(WaitForm1)
-            SplashScreenManager.ShowForm(prgs)
+            SplashScreenManager.ShowForm(GetType(WaitForm1))
             Dim donen As String = olustur.KasiyerGonder(kasalar)
             SplashScreenManager.CloseForm()
 
@@ -376,8 +364,7 @@ Public Class Form1
             etiketIslemTuru = 0
             Dim tur As New EtiketTuru
             tur.ShowDialog()
-            Dim prgs As System.Type = GetType(WaitForm1)
-            SplashScreenManager.ShowForm(prgs)
+            SplashScreenManager.ShowForm(GetType(WaitForm1))
             Dim donen As String = olustur.EtiketGonder(kasalarSicilNo, kasalar, etiketIslemTuru)
             SplashScreenManager.CloseForm()
 
@@ -394,11 +381,9 @@ Public Class Form1
     ''' </summary>
     Private Sub KASA_Click(sender As Object, e As EventArgs) Handles KASA.Click
 
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         Dim dal As New dal
-        Dim dtKasalar As New DataTable
-        dtKasalar = dal.DT_data("select KASA_NO,DOSYA_YOLU,BK_KASA_AD,TR_LOKASYON  FROM MARKET_KASA_TERAZI WHERE MARKET_KASA_TERAZI_MARKALARI=105", "MARKET_KASA_TERAZI_MARKALARI")
+        Dim dtKasalar As DataTable = dal.DT_data("select KASA_NO,DOSYA_YOLU,BK_KASA_AD,TR_LOKASYON  FROM MARKET_KASA_TERAZI WHERE MARKET_KASA_TERAZI_MARKALARI=105", "MARKET_KASA_TERAZI_MARKALARI")
         Dim hsKasalar As New Hashtable
         For i = 0 To dtKasalar.Rows.Count - 1
             ' Of two rows with the same KASA_NO only the first is kept, as the till server holds
@@ -408,7 +393,7 @@ Public Class Form1
         Dim donen As String = olustur.KasaEkle(hsKasalar)
         SplashScreenManager.CloseForm()
         If donen = "1" Then
-            Dim CRdt As New DataTable
+            Dim CRdt As DataTable
             ' This reload has no LOKASYON column and no branch or location filter, so after it the
             ' grid lists every register without location names until the form is loaded again.
             CRdt = DT_data_Inter("SELECT SERVERCASHREGISTERID,CASHREGISTERNO,REGISTERCODE FROM SERVER_CASHREGISTER", "SERVER_CASHREGISTER")
@@ -422,8 +407,7 @@ Public Class Form1
 
     Private Sub EFATURA_Click(sender As Object, e As EventArgs) Handles EFATURA.Click
         secilenKasalar()
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         Dim donen As String = olustur.EFaturaKullanicilari(kasalar)
         SplashScreenManager.CloseForm()
 
@@ -447,7 +431,7 @@ Public Class Form1
         olustur.KoordinatGonder(kasalar)
     End Sub
 
-    Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles ETIKET_TUSLARI_DOKUNMATIK_BTN.Click
+    Private Sub ETIKET_TUSLARI_DOKUNMATIK_BTN_Click(sender As Object, e As EventArgs) Handles ETIKET_TUSLARI_DOKUNMATIK_BTN.Click
         secilenKasalar()
         Dim dgr As New EtiketTuslariDokunmatik
         ' The dialog gets the register codes, and the send runs only when it reports donusTipi =
@@ -456,8 +440,7 @@ Public Class Form1
         dgr.ShowDialog()
         If dgr.donusTipi = 1 Then
             etiketIslemTuru = 1
-            Dim prgs As System.Type = GetType(WaitForm1)
-            SplashScreenManager.ShowForm(prgs)
+            SplashScreenManager.ShowForm(GetType(WaitForm1))
             Dim donen As String = olustur.EtiketGonderDokunmatik(kasalarSicilNo, kasalar, etiketIslemTuru)
             SplashScreenManager.CloseForm()
 
@@ -492,8 +475,7 @@ Public Class Form1
         ' The Degisenler dialog returns its changed-product rows in tck.dt; they are sent only
         ' when it sets sonuc to True.
         If tck.sonuc = True Then
-            Dim prgs As System.Type = GetType(WaitForm1)
-            SplashScreenManager.ShowForm(prgs)
+            SplashScreenManager.ShowForm(GetType(WaitForm1))
             Dim donen As String
             gonderimloglari.Items.Clear()
             donen = olustur.TekUrunGonder(kasalar, kasalarSicilNo, 1, baslangic, son, gonderimloglari, tck.dt)
@@ -516,11 +498,10 @@ Public Class Form1
 
     Private Sub ETIKET_TUSLARI_POS_MENU_Click(sender As Object, e As EventArgs) Handles ETIKET_TUSLARI_POS_MENU.Click
         secilenKasalar()
-        Dim prgs As System.Type = GetType(WaitForm1)
-        SplashScreenManager.ShowForm(prgs)
+        SplashScreenManager.ShowForm(GetType(WaitForm1))
         ' Takes the label keys from the ERP12 POS fast menu and sends them to the ticked
         ' registers; unlike URUN_Click it does not clear the log list first.
-        Dim sonuc As String = olustur.SendFastButtonsToErp12PosMenu(kasalarSicilNo, kasalar)
+        Dim sonuc As String = olustur.SendFastButtonsFromErp12PosMenu(kasalarSicilNo, kasalar)
         SplashScreenManager.CloseForm()
         If sonuc = "1" Then
             MsgBox("İşlem Tamamlandı.")
