@@ -59,10 +59,6 @@ Public Class Kordinat
             If s <> "1" Then sonuc = s
         Next
 
-        Dim arr As New ArrayList
-        For i = 0 To kasalar.Count - 1
-            arr.Add(kasalar.Keys(i))
-        Next
         MessageBox.Show(If(sonuc = "1", "İşlem tamamlandı.", sonuc))
         Me.Close()
     End Sub
@@ -80,10 +76,6 @@ Public Class Kordinat
             Next
         Next
 
-        Dim arr As New ArrayList
-        For i = 0 To kasalar.Count - 1
-            arr.Add(kasalar.Keys(i))
-        Next
         MessageBox.Show(If(sonuc = "1", "İşlem tamamlandı.", sonuc))
         Me.Close()
     End Sub
@@ -105,8 +97,7 @@ Public Class Kordinat
         ' Takes rows of this type from all registers without filtering by Sicil_No, so whichever
         ' register's row comes first fills the boxes.
         sql = " SELECT X1,Y1,X2,Y2,X3,Y3,Satir FROM POS_KOORDINAT WHERE Tip=" & tipi
-        Dim tablo As New DataTable
-        tablo = DT_data_Inter(sql, "POS_KOORDINAT")
+        Dim tablo As DataTable = DT_data_Inter(sql, "POS_KOORDINAT")
 
         ' When no row exists for the chosen type, the boxes keep the values shown for the previous
         ' type, and saving then copies those values to the new type.
@@ -128,8 +119,7 @@ Public Class Kordinat
     ''' String or Integer field throw.
     ''' </summary>
     Private Sub ayarlar()
-        Dim tablox As New DataTable
-        tablox = dbl.DT_data("SELECT AD,TERAZITARTIMBAYRAGI1, TERAZITARTIMBAYRAGI2, TERAZITARTIMBAYRAGI3, TERAZITUTARBAYRAGI, TERAZIADETBAYRAGI,STOK_FIYAT_AD_VARSAYILAN,VERGI_DAIRESI,VERGI_NUMARASI,MERSIS_NO,WEB FROM FIRMASABITLERI", "FIRMASABITLERI")
+        Dim tablox As DataTable = dbl.DT_data("SELECT AD,TERAZITARTIMBAYRAGI1, TERAZITARTIMBAYRAGI2, TERAZITARTIMBAYRAGI3, TERAZITUTARBAYRAGI, TERAZIADETBAYRAGI,STOK_FIYAT_AD_VARSAYILAN,VERGI_DAIRESI,VERGI_NUMARASI,MERSIS_NO,WEB FROM FIRMASABITLERI", "FIRMASABITLERI")
 
         _TERAZITARTIMBAYRAGI1 = tablox.Rows(0).Item("TERAZITARTIMBAYRAGI1")
         _TERAZITARTIMBAYRAGI2 = tablox.Rows(0).Item("TERAZITARTIMBAYRAGI2")
@@ -142,8 +132,7 @@ Public Class Kordinat
         MERSIS_NO = tablox.Rows(0).Item("MERSIS_NO")
         WEB = tablox.Rows(0).Item("WEB")
 
-        Dim tablo As New DataTable
-        tablo = DT_data_Inter("SELECT SERVERCOMPANYID,TAXOFFICE FROM SERVER_COMPANY", "SERVER_COMPANY")
+        Dim tablo As DataTable = DT_data_Inter("SELECT SERVERCOMPANYID,TAXOFFICE FROM SERVER_COMPANY", "SERVER_COMPANY")
         ' When the first SERVER_COMPANY row has no tax office, the name, tax office and tax number
         ' are copied from FIRMASABITLERI. The UPDATE has no WHERE clause, so every SERVER_COMPANY
         ' row receives these values.
@@ -171,8 +160,7 @@ Public Class Kordinat
         belgeTuru.SelectedIndex = 0
         ayarlar()
 
-        Dim tablo As New DataTable
-        tablo = DT_data_Inter("SELECT CASHREGISTERNO,REGISTERCODE FROM SERVER_CASHREGISTER", "SERVER_CASHREGISTER")
+        Dim tablo As DataTable = DT_data_Inter("SELECT CASHREGISTERNO,REGISTERCODE FROM SERVER_CASHREGISTER", "SERVER_CASHREGISTER")
         If Not IsNothing(tablo) Then
             For i = 0 To tablo.Rows.Count - 1
                 ' Hashtable.Add throws on a repeated CASHREGISTERNO, which would end the load with
@@ -197,24 +185,23 @@ Public Class Kordinat
             sqlsil.Parameters.AddWithValue("@Tip", CStr(Tip))
             sqlsil.Parameters.AddWithValue("@Sicil_No", Sicil_No)
             sqlsil.ExecuteNonQuery()
-            Dim strSql As String = String.Empty
-            strSql = "INSERT INTO POS_KOORDINAT(Sicil_No,Tip,X1,Y1,X2,Y2,X3,Y3,Satir,Kayit_Tarihi,SERVERCOMPANYID) VALUES(@Sicil_No,@Tip,@X1,@Y1,@X2,@Y2,@X3,@Y3,@Satir,@Kayit_Tarihi,@SERVERCOMPANYID)"
-            Dim SQLCommand As New SqlCommand(strSql, InterConnection, myTrans)
-            SQLCommand.Parameters.AddWithValue("@Sicil_No", Sicil_No)
-            SQLCommand.Parameters.AddWithValue("@Tip", Tip)
+            Dim strSql As String = "INSERT INTO POS_KOORDINAT(Sicil_No,Tip,X1,Y1,X2,Y2,X3,Y3,Satir,Kayit_Tarihi,SERVERCOMPANYID) VALUES(@Sicil_No,@Tip,@X1,@Y1,@X2,@Y2,@X3,@Y3,@Satir,@Kayit_Tarihi,@SERVERCOMPANYID)"
+            Dim cmd As New SqlCommand(strSql, InterConnection, myTrans)
+            cmd.Parameters.AddWithValue("@Sicil_No", Sicil_No)
+            cmd.Parameters.AddWithValue("@Tip", Tip)
             ' Text box contents are sent as strings, and SQL Server converts them to the column
             ' types. Text that does not convert makes the insert fail, and the transaction rolls
             ' back.
-            SQLCommand.Parameters.AddWithValue("@X1", X1.Text)
-            SQLCommand.Parameters.AddWithValue("@Y1", Y1.Text)
-            SQLCommand.Parameters.AddWithValue("@X2", X2.Text)
-            SQLCommand.Parameters.AddWithValue("@Y2", Y2.Text)
-            SQLCommand.Parameters.AddWithValue("@X3", X3.Text)
-            SQLCommand.Parameters.AddWithValue("@Y3", Y3.Text)
-            SQLCommand.Parameters.AddWithValue("@Satir", SATIR.Text)
-            SQLCommand.Parameters.AddWithValue("@Kayit_Tarihi", Now)
-            SQLCommand.Parameters.AddWithValue("@SERVERCOMPANYID", SERVERCOMPANYID)
-            SQLCommand.ExecuteNonQuery()
+            cmd.Parameters.AddWithValue("@X1", X1.Text)
+            cmd.Parameters.AddWithValue("@Y1", Y1.Text)
+            cmd.Parameters.AddWithValue("@X2", X2.Text)
+            cmd.Parameters.AddWithValue("@Y2", Y2.Text)
+            cmd.Parameters.AddWithValue("@X3", X3.Text)
+            cmd.Parameters.AddWithValue("@Y3", Y3.Text)
+            cmd.Parameters.AddWithValue("@Satir", SATIR.Text)
+            cmd.Parameters.AddWithValue("@Kayit_Tarihi", Now)
+            cmd.Parameters.AddWithValue("@SERVERCOMPANYID", SERVERCOMPANYID)
+            cmd.ExecuteNonQuery()
             myTrans.Commit()
         Catch ex As Exception
             myTrans.Rollback()
@@ -232,12 +219,12 @@ Public Class Kordinat
     Function DT_data_Inter(ByVal SQL As String, ByVal Tablo As String) As DataTable
         Try
             InterConnection.Open()
-            Dim Command As New SqlCommand(SQL, InterConnection)
-            Dim DataAdapt As New SqlDataAdapter(Command)
-            Dim CommandBuilder As New SqlCommandBuilder(DataAdapt)
-            Dim DataSet As New DataSet
-            DataAdapt.Fill(DataSet, Tablo)
-            DT_data_Inter = DataSet.Tables(Tablo)
+            Dim cmd As New SqlCommand(SQL, InterConnection)
+            Dim DataAdapt As New SqlDataAdapter(cmd)
+            Dim builder As New SqlCommandBuilder(DataAdapt)
+            Dim ds As New DataSet
+            DataAdapt.Fill(ds, Tablo)
+            DT_data_Inter = ds.Tables(Tablo)
         Catch ex As Exception
             DT_data_Inter = Nothing
         Finally
@@ -254,11 +241,9 @@ Public Class Kordinat
         InterConnection.Open()
         Dim myTrans As SqlTransaction = InterConnection.BeginTransaction()
         Try
-            Dim strSql As String = sql
-
-            Dim SQLCommand As New SqlCommand(strSql, InterConnection, myTrans)
-            SQLCommand.Parameters.AddRange(parametreler)
-            SQLCommand.ExecuteNonQuery()
+            Dim cmd As New SqlCommand(sql, InterConnection, myTrans)
+            cmd.Parameters.AddRange(parametreler)
+            cmd.ExecuteNonQuery()
             myTrans.Commit()
         Catch ex As Exception
             myTrans.Rollback()
@@ -280,17 +265,16 @@ Public Class Kordinat
             InterConnection.Open()
             Dim myTrans As SqlTransaction = InterConnection.BeginTransaction()
             Try
-                Dim strSql As String = String.Empty
-                strSql = "INSERT INTO SERVER_MESSAGE(SERVERCASHREGISTERID,CODE,DATECREATED,SESSIONIDCREATED,STATUS,ISDELETED,CASHREGISTERNO) VALUES(@SERVERCASHREGISTERID,@CODE,@DATECREATED,@SESSIONIDCREATED,@STATUS,@ISDELETED,@CASHREGISTERNO);SELECT SCOPE_IDENTITY()"
-                Dim SQLCommand As New SqlCommand(strSql, InterConnection, myTrans)
-                SQLCommand.Parameters.AddWithValue("@SERVERCASHREGISTERID", kasaNo(i))
-                SQLCommand.Parameters.AddWithValue("@CODE", Mesajkodu)
-                SQLCommand.Parameters.AddWithValue("@DATECREATED", Now)
-                SQLCommand.Parameters.AddWithValue("@SESSIONIDCREATED", 0)
-                SQLCommand.Parameters.AddWithValue("@STATUS", 1)
-                SQLCommand.Parameters.AddWithValue("@ISDELETED", 0)
-                SQLCommand.Parameters.AddWithValue("@CASHREGISTERNO", kasaNo(i))
-                Dim mesajid As Integer = SQLCommand.ExecuteScalar()
+                Dim strSql As String = "INSERT INTO SERVER_MESSAGE(SERVERCASHREGISTERID,CODE,DATECREATED,SESSIONIDCREATED,STATUS,ISDELETED,CASHREGISTERNO) VALUES(@SERVERCASHREGISTERID,@CODE,@DATECREATED,@SESSIONIDCREATED,@STATUS,@ISDELETED,@CASHREGISTERNO);SELECT SCOPE_IDENTITY()"
+                Dim cmd As New SqlCommand(strSql, InterConnection, myTrans)
+                cmd.Parameters.AddWithValue("@SERVERCASHREGISTERID", kasaNo(i))
+                cmd.Parameters.AddWithValue("@CODE", Mesajkodu)
+                cmd.Parameters.AddWithValue("@DATECREATED", Now)
+                cmd.Parameters.AddWithValue("@SESSIONIDCREATED", 0)
+                cmd.Parameters.AddWithValue("@STATUS", 1)
+                cmd.Parameters.AddWithValue("@ISDELETED", 0)
+                cmd.Parameters.AddWithValue("@CASHREGISTERNO", kasaNo(i))
+                Dim mesajid As Integer = cmd.ExecuteScalar()
                 mesajlar = mesajlar & "," & mesajid
                 myTrans.Commit()
             Catch ex As Exception

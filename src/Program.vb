@@ -36,7 +36,7 @@ Public Class Program
 		tabloDoldur()
 
 
-		Dim MARKET_KASA_TERAZI As New DataTable
+		Dim dtPosCihazlari As DataTable
         ' Single quotes in the register number are doubled so the value stays inside the SQL
         ' string literal; the result becomes the window title.
         Dim KasaAdi As String = dbl.Degerver("SELECT CONCAT(L.AD,' - ',K.DOSYA_YOLU) FROM MARKET_KASA_TERAZI K,LOKASYON L WHERE L.ID=K.TR_LOKASYON  AND K.DOSYA_YOLU='" & Replace(CStr(kasalarSicilNo(0)), "'", "''") & "'")
@@ -44,40 +44,40 @@ Public Class Program
 
 		' The lookup offers only active terminals of active banks; ID is the stored value and AD,
 		' built as bank name and terminal name joined by "/", is the text shown in the grid.
-		MARKET_KASA_TERAZI = dbl.DT_data("SELECT P.ID,CONCAT(B.AD,'/',P.AD) AS AD,L.AD AS LOKASYON FROM BANKA B,BANKA_POS P,LOKASYON L WHERE B.ID=P.BANKA AND L.ID=P.LOKASYON AND P.AKTIF=1 AND B.AKTIF=1", "POS")
-		POSCIHAZ.DataSource = MARKET_KASA_TERAZI
+		dtPosCihazlari = dbl.DT_data("SELECT P.ID,CONCAT(B.AD,'/',P.AD) AS AD,L.AD AS LOKASYON FROM BANKA B,BANKA_POS P,LOKASYON L WHERE B.ID=P.BANKA AND L.ID=P.LOKASYON AND P.AKTIF=1 AND B.AKTIF=1", "POS")
+		POSCIHAZ.DataSource = dtPosCihazlari
 
 		Dim yenikayit As Boolean = False
 
-		Dim MARKET_KASA_TERAZI_win As New DataTable
+		Dim dtProgram As DataTable
 		' When this till has no row yet, the whole table is read and its first row serves as a
 		' template for the text fields; yenikayit then blocks copying the key assignments.
-		MARKET_KASA_TERAZI_win = dbl.DT_data("SELECT * FROM MARKET_INTER_WIN_PROGRAM WHERE SICILNO='" & Replace(CStr(kasalarSicilNo(0)), "'", "''") & "'", "MARKET_INTER_WIN_PROGRAM")
-		If MARKET_KASA_TERAZI_win.Rows.Count = 0 Then
-			MARKET_KASA_TERAZI_win = dbl.DT_data("SELECT * FROM MARKET_INTER_WIN_PROGRAM", "MARKET_INTER_WIN_PROGRAM")
+		dtProgram = dbl.DT_data("SELECT * FROM MARKET_INTER_WIN_PROGRAM WHERE SICILNO='" & Replace(CStr(kasalarSicilNo(0)), "'", "''") & "'", "MARKET_INTER_WIN_PROGRAM")
+		If dtProgram.Rows.Count = 0 Then
+			dtProgram = dbl.DT_data("SELECT * FROM MARKET_INTER_WIN_PROGRAM", "MARKET_INTER_WIN_PROGRAM")
 			yenikayit = True
 		End If
 		' With an empty table the fields stay blank and the grid keeps only its fixed TUS names.
-		If MARKET_KASA_TERAZI_win.Rows.Count > 0 Then
+		If dtProgram.Rows.Count > 0 Then
 
 			' Each column value is converted implicitly to String, so these columns must hold
 			' text, not NULL, for the load to succeed.
-			L1.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L1")
-			L2.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L2")
-			L3.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L3")
-			L4.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L4")
-			L5.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L5")
-			L6.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L6")
-			L7.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L7")
-			L8.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("L8")
-			LIMIT.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("LIMIT")
+			L1.Text = dtProgram.Rows(0).Item("L1")
+			L2.Text = dtProgram.Rows(0).Item("L2")
+			L3.Text = dtProgram.Rows(0).Item("L3")
+			L4.Text = dtProgram.Rows(0).Item("L4")
+			L5.Text = dtProgram.Rows(0).Item("L5")
+			L6.Text = dtProgram.Rows(0).Item("L6")
+			L7.Text = dtProgram.Rows(0).Item("L7")
+			L8.Text = dtProgram.Rows(0).Item("L8")
+			LIMIT.Text = dtProgram.Rows(0).Item("LIMIT")
 
-			MESAJ1.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("KM1")
-			MESAJ2.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("KM2")
-			MESAJ3.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("KM3")
-			MESAJ4.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("KM4")
-			MESAJ5.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("KM5")
-			MESAJ6.Text = MARKET_KASA_TERAZI_win.Rows(0).Item("KM6")
+			MESAJ1.Text = dtProgram.Rows(0).Item("KM1")
+			MESAJ2.Text = dtProgram.Rows(0).Item("KM2")
+			MESAJ3.Text = dtProgram.Rows(0).Item("KM3")
+			MESAJ4.Text = dtProgram.Rows(0).Item("KM4")
+			MESAJ5.Text = dtProgram.Rows(0).Item("KM5")
+			MESAJ6.Text = dtProgram.Rows(0).Item("KM6")
 
 
 			If yenikayit = False Then
@@ -85,7 +85,7 @@ Public Class Program
 				' writing to the underlying DataRow updates the bound grid, and the lookup shows
 				' the matching terminal name.
 				For index = 1 To 15
-					CType(GridView1.GetDataRow(index - 1), DataRow)("POS") = MARKET_KASA_TERAZI_win.Rows(0).Item("K" & index)
+					GridView1.GetDataRow(index - 1)("POS") = dtProgram.Rows(0).Item("K" & index)
 				Next
 
 			End If
@@ -179,10 +179,10 @@ Public Class Program
             InterConnection.Open()
             Dim MYCOMMAND As SqlClient.SqlCommand
             Dim LOGOADAPTER As SqlClient.SqlDataAdapter
-            Dim myImageBuilder As SqlClient.SqlCommandBuilder
+            Dim myCommandBuilder As SqlClient.SqlCommandBuilder
             MYCOMMAND = New SqlClient.SqlCommand(SQL, InterConnection)
             LOGOADAPTER = New SqlClient.SqlDataAdapter(MYCOMMAND)
-            myImageBuilder = New SqlClient.SqlCommandBuilder(LOGOADAPTER)
+            myCommandBuilder = New SqlClient.SqlCommandBuilder(LOGOADAPTER)
             Dim MYDATASET As New DataSet
 
             LOGOADAPTER.Fill(MYDATASET, Tablo)
@@ -432,17 +432,15 @@ Public Class Program
 
         Dim yeniliste As New Hashtable
 		Dim yeniDal As New dal
-		Dim MARKET_KASA_TERAZI_win As New DataTable
-
-		MARKET_KASA_TERAZI_win = yeniDal.DT_data("SELECT * FROM MARKET_INTER_WIN_PROGRAM where SICILNO='" & Replace(CStr(kasalarSicilNo(0)), "'", "''") & "'", "MARKET_INTER_WIN_PROGRAM")
+		Dim dtProgram As DataTable = yeniDal.DT_data("SELECT * FROM MARKET_INTER_WIN_PROGRAM where SICILNO='" & Replace(CStr(kasalarSicilNo(0)), "'", "''") & "'", "MARKET_INTER_WIN_PROGRAM")
 
         Try
-            If MARKET_KASA_TERAZI_win.Rows.Count > 0 Then
+            If dtProgram.Rows.Count > 0 Then
                 For index = 1 To 15
                     ' Only K values that are not empty count, so keys saved as "" are left out;
                     ' e.g. K4 = "15" adds entry 4 with the text of LK4 as its value.
-                    If MARKET_KASA_TERAZI_win.Rows(0).Item("K" & index).ToString.Length > 0 Then
-						yeniliste.Add(index, MARKET_KASA_TERAZI_win.Rows(0).Item("LK" & index))
+                    If dtProgram.Rows(0).Item("K" & index).ToString.Length > 0 Then
+						yeniliste.Add(index, dtProgram.Rows(0).Item("LK" & index))
 					End If
                 Next
             End If

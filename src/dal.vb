@@ -11,7 +11,7 @@ Public Class dal
     Private error_Message As New Text.StringBuilder
     Public con As SqlConnection
     Private Ek_sorgular As New ArrayList
-    Private maxPoolSize As Integer = 100
+    Private acilanBaglantiSayisi As Integer = 100
     Public Sub New()
         _SQL_YOK_MU = Not Baglan()
         Kapat()
@@ -111,7 +111,7 @@ Public Class dal
                         COMM.CommandType = CommandType.Text
                         Dim KIMIM As Integer = KIM_NERDE(HT("TABLO").ToString)
 
-                        Dim DT As New DataTable
+                        Dim DT As DataTable
                         If KIMIM = 0 Then
                             SQL = "SELECT COLUMN_NAME,ISNULL(CHARACTER_MAXIMUM_LENGTH,0) AS COLUM_SIZE ,DATA_TYPE FROM INFORMATION_SCHEMA.COLUMNS WITH (NOLOCK) WHERE TABLE_NAME ='" & Replace(HT("TABLO").ToString, "'", "''") & "'"
                             DT = DT_data(SQL, HT("TABLO").ToString)
@@ -192,7 +192,7 @@ Public Class dal
 
                 Try
                     TRANS.Rollback()
-                Catch ex61 As Exception
+                Catch rollbackEx As Exception
                 End Try
             Finally
                 conx.Close()
@@ -380,19 +380,19 @@ Public Class dal
 
     Public Sub sqlPoolBosalt()
         SqlClient.SqlConnection.ClearAllPools()
-        Me.maxPoolSize = 0
+        Me.acilanBaglantiSayisi = 0
     End Sub
     Public Function Baglan() As Boolean
         Try
 
 
-            If Me.maxPoolSize < 100 Then
+            If Me.acilanBaglantiSayisi < 100 Then
                 con = New SqlConnection(ConfigurationManager.ConnectionStrings("SQL").ConnectionString)
                 con.Open()
-                Me.maxPoolSize += 1
+                Me.acilanBaglantiSayisi += 1
             Else
                 SqlClient.SqlConnection.ClearAllPools()
-                Me.maxPoolSize = 0
+                Me.acilanBaglantiSayisi = 0
                 con = New SqlConnection(ConfigurationManager.ConnectionStrings("SQL").ConnectionString)
                 con.Open()
             End If
