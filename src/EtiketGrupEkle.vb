@@ -12,8 +12,7 @@ Public Class EtiketGrupEkle
 
     Private Sub EtiketGrupEkle_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim a As New dal
-        Dim tbl As New DataTable
-        tbl = a.DT_data("SELECT DOSYA_YOLU AS AD FROM MARKET_KASA_TERAZI", "KASALAR")
+        Dim tbl As DataTable = a.DT_data("SELECT DOSYA_YOLU AS AD FROM MARKET_KASA_TERAZI", "KASALAR")
 
         rpKasalar.DataSource = tbl
 
@@ -24,9 +23,7 @@ Public Class EtiketGrupEkle
             sorgu += " WHERE SICILNO='" & Replace(CStr(kasalarSicilNo(0)), "'", "''") & "'"
         End If
 
-        Dim tblGrup As New DataTable
-
-        tblGrup = a.DT_data(sorgu, "data")
+        Dim tblGrup As DataTable = a.DT_data(sorgu, "data")
         GridControl1.DataSource = tblGrup
 
         If kasalarSicilNo.Count > 1 Then

@@ -18,14 +18,14 @@ Public Class EtiketTuslari
     Private Sub EtiketTuslari_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         donusTipi = 0
         Dim BAGLAN As New dal()
-        Dim dtrpSTOK As New DataTable
+        Dim dtrpSTOK As DataTable
         ' Each barcode is joined through its stock unit to the product name. The lookup editor
         ' shows AD and stores BARKOD in the cell, so a product with several units or barcodes
         ' appears once per barcode.
         dtrpSTOK = BAGLAN.DT_data("SELECT S.AD,B.BARKOD FROM STOK S,STOK_STOK_BIRIM BR,STOK_BARKOD B WHERE S.ID=BR.STOK AND BR.ID=B.STOK_STOK_BIRIM", "STOK_BARKOD")
         RpBarkod.DataSource = dtrpSTOK
 
-        Dim dt As New DataTable
+        Dim dt As DataTable
         ' Only the ungrouped rows, the ones that the save rewrites, are read here, and each one is
         ' placed by its ID in the loop below.
         dt = BAGLAN.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP IS NULL", "STOK_HIZLI_MENU")

@@ -30,7 +30,7 @@ Public Class EtiketTuslariDokunmatik
 
 
         Dim veri As New dal
-        Dim MenuTablo As New DataTable
+        Dim MenuTablo As DataTable
         Dim sorgu As String = "SELECT ID,AD FROM POS_HIZLI_MENU_GRUP"
         ' Several tills share the groups stored with SICILNO 0, while a single till gets only its
         ' own groups, with quotes in its serial doubled.
@@ -45,7 +45,7 @@ Public Class EtiketTuslariDokunmatik
 
     Private Sub EtiketTuslariDokunmatik_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim veri As New dal
-        Dim MenuTablo As New DataTable
+        Dim MenuTablo As DataTable
         Dim sorgu As String = "SELECT ID,AD FROM POS_HIZLI_MENU_GRUP"
         If kasalarSicilNo.Count > 1 Then
             sorgu &= " WHERE SICILNO=0"
@@ -55,14 +55,13 @@ Public Class EtiketTuslariDokunmatik
         MenuTablo = veri.DT_data(sorgu, "DATA")
         GRUPLAR.Properties.DataSource = MenuTablo
 
-        Dim dt_MENU As New DataTable
+        Dim dt_MENU As DataTable
         ' Lookup source for the slot editor: the grid stores BARKOD and shows the product AD.
         dt_MENU = veri.DT_data("SELECT S.AD,B.BARKOD FROM STOK S,STOK_STOK_BIRIM BR,STOK_BARKOD B WHERE S.ID=BR.STOK AND BR.ID=B.STOK_STOK_BIRIM", "STOK_BARKOD")
         RpBarkod.DataSource = dt_MENU
         ' No group is selected yet, so the slots start from the rows stored under group 0.
         Dim defGRUP As String = "0"
-        Dim MENUTABLO1 As New DataTable
-        MENUTABLO1 = veri.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP=" & defGRUP, "STOK_HIZLI_MENU")
+        Dim MENUTABLO1 As DataTable = veri.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP=" & defGRUP, "STOK_HIZLI_MENU")
 
         ' Must come before the loop, because GetDataRow can only address rows that tabloDoldur has
         ' just created.
@@ -93,8 +92,7 @@ Public Class EtiketTuslariDokunmatik
     Private Sub GRUPLAR_EditValueChanged(sender As Object, e As EventArgs) Handles GRUPLAR.EditValueChanged
         Dim defGRUP As String = GRUPLAR.EditValue.ToString
         Dim veri As New dal
-        Dim MENUTABLO As New DataTable
-        MENUTABLO = veri.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP=" & defGRUP, "DATA")
+        Dim MENUTABLO As DataTable = veri.DT_data("SELECT * FROM POS_HIZLI_MENU WHERE POS_HIZLI_MENU_GRUP=" & defGRUP, "DATA")
         tabloDoldur()
         For t = 0 To MENUTABLO.Rows.Count - 1
             Dim indexINT As Integer

@@ -7,8 +7,7 @@ Public Class Kasiyerler
     End Sub
     Private Sub kasiyerleriGetir()
         Dim iDAL As New dal
-        Dim ikasiyerDT As New DataTable
-        ikasiyerDT = iDAL.DT_data("SELECT P.ID,C.AD,P.PERSONEL_NO,P.SIFRE FROM CARI C,CARI_PERSONEL P WHERE C.ID=P.CARI AND P.CARI_PERSONEL_TUR=3 ORDER BY P.PERSONEL_NO ASC", "PERSONEL")
+        Dim ikasiyerDT As DataTable = iDAL.DT_data("SELECT P.ID,C.AD,P.PERSONEL_NO,P.SIFRE FROM CARI C,CARI_PERSONEL P WHERE C.ID=P.CARI AND P.CARI_PERSONEL_TUR=3 ORDER BY P.PERSONEL_NO ASC", "PERSONEL")
         GRD.DataSource = ikasiyerDT
     End Sub
 
